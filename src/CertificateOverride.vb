@@ -1,0 +1,13 @@
+Imports System.Net.Security
+Imports System.Security.Cryptography.X509Certificates
+
+Public Class CertificateOverride
+    Function RemoteCertificateValidationCallback(
+        ByVal sender As Object,
+        ByVal certificate As X509Certificate,
+        ByVal chain As X509Chain,
+        ByVal sslPolicyErrors As SslPolicyErrors) _
+        As Boolean
+        Return True
+    End Function
+End Class

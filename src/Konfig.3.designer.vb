@@ -1,0 +1,4 @@
+Partial Class Konfig
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -239,11 +239,11 @@ Partial Public Class Form1
                         RecLastMaster.Text = "Error " & Err.Number.ToString & " - link to Reporting fails"
                     End If
                     RepRekur = False
-                    nextT = Timer
+                    nextT = DateAndTime.Timer
                     Do
                         System.Windows.Forms.Application.DoEvents()
-                        If Val(Timer) - Val(nextT) < 0 Then Exit Do
-                    Loop Until (Val(Timer) - ExtraDelay - Val(nextT)) > 5 'Wait 6 sec
+                        If Val(DateAndTime.Timer) - Val(nextT) < 0 Then Exit Do
+                    Loop Until (Val(DateAndTime.Timer) - ExtraDelay - Val(nextT)) > 5 'Wait 6 sec
                     If My.Computer.Network.Ping(PureIP(Konfig.RepIPadr.Text), 2000) Then
                     Else
                         Exit Sub
@@ -251,11 +251,11 @@ Partial Public Class Form1
                 End If
             End If
             ReportingOK = True
-            nextT = Timer
+            nextT = DateAndTime.Timer
             Do
                 System.Windows.Forms.Application.DoEvents()
-                If Val(Timer) - Val(nextT) < 0 Then Exit Do
-            Loop Until (Val(Timer) - ExtraDelay - Val(nextT)) > 5 'Wait 6 sec
+                If Val(DateAndTime.Timer) - Val(nextT) < 0 Then Exit Do
+            Loop Until (Val(DateAndTime.Timer) - ExtraDelay - Val(nextT)) > 5 'Wait 6 sec
             Rhostname = Konfig.RepIPadr.Text
             LedStbREP.BackColor = Color.Gray
             LedActREP.BackColor = Color.GreenYellow

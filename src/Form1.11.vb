@@ -6,9 +6,6 @@ Imports System.DirectoryServices
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public Rdata As Object(,)
-    Public Cdata As Object()
-
     ''' <summary>
     ''' Saves one capture described by PCAPfiles, Rdata and Cdata. It copies the capture into REC\,
     ''' renames it to the CDR name, writes the encrypted XML, moves or backs it up and adds the TAN.

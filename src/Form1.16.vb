@@ -3,16 +3,6 @@ Imports System.Xml
 Partial Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Columns: 0 id, 1/9 first/last ep1 number, 2/10 first/last ep1 name, 3/11 first/last ep2
-    ''' number, 4/12 first/last ep2 name, 5 direction, 6 ring seconds, 7 pbx, 8 time.
-    ''' </summary>
-    Public Rdata As Object(,) ' reporting data
-    ''' <summary>
-    ''' 0 id, 1/2 agent number/name, 3/4 other number/name, 5 to 8 direction, ring, pbx, time, 9 end
-    ''' minute of day.
-    ''' </summary>
-    Public Cdata As Object() 'calculated agent data
 
 
     Public Sub XMLDecoder(Mystring As String)

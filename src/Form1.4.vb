@@ -10,8 +10,16 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public FileToKill(100, 1) As String
-    Public Rdata(99, 12)
-    Public Cdata(9)
+    ''' <summary>
+    ''' Columns: 0 id, 1/9 first/last ep1 number, 2/10 first/last ep1 name, 3/11 first/last ep2
+    ''' number, 4/12 first/last ep2 name, 5 direction, 6 ring seconds, 7 pbx, 8 time.
+    ''' </summary>
+    Public Rdata(99, 12) ' reporting data
+    ''' <summary>
+    ''' 0 id, 1/2 agent number/name, 3/4 other number/name, 5 to 8 direction, ring, pbx, time, 9 end
+    ''' minute of day.
+    ''' </summary>
+    Public Cdata(9) 'calculated agent data
 
     Public PCAPfiles(6) As String
     Public DemoMode As Boolean = True
@@ -607,7 +615,7 @@ Partial Public Class Form1
         ' If these threads are different, it returns true.
         Try
             If Me.InvokeRequired Then
-                Dim d As New ClearListCallback(AddressOf StartArray)
+                Dim d As New ClearListCallback(AddressOf ClearItem)
                 Me.Invoke(d, New Object() {New Object()})
             Else
 

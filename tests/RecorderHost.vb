@@ -1,0 +1,64 @@
+''' <summary>
+''' Runs the recorder's own forms in the test process: each call gets a fresh UI thread, so the
+''' default instances (Form1, Konfig) are new, as at a program start. The settings folder is the
+''' one the program itself picks without RECPATH: ApplicationData\pelvovo\pelvovo Recorder\.
+''' </summary>
+Public Module RecorderHost
+
+    ''' <summary>Runs body on a new STA thread and rethrows what it threw.</summary>
+    Public Sub OnUiThread(body As Action)
+        Dim failure As Exception = Nothing
+        Dim th As New Thread(Sub()
+                                 Try
+                                     body()
+                                 Catch ex As Exception
+                                     failure = ex
+                                 End Try
+                             End Sub)
+        th.SetApartmentState(ApartmentState.STA)
+        th.Start()
+        If Not th.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("UI thread still running")
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Keeps the message loop going until done or the time is up; returns done.</summary>
+    Public Function PumpUntil(done As Func(Of Boolean), seconds As Double) As Boolean
+        Dim until = Date.Now.AddSeconds(seconds)
+        Do
+            Application.DoEvents()
+            If done() Then Return True
+            Thread.Sleep(20)
+        Loop While Date.Now < until
+        Return done()
+    End Function
+
+    ''' <summary>
+    ''' A new, empty settings folder as the program finds it (XDG_CONFIG_HOME is Mono's
+    ''' ApplicationData); returns it with a trailing separator.
+    ''' </summary>
+    Public Function NewSettingsFolder() As String
+        Dim root = Path.Combine(Path.GetTempPath(), "recorder-test-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", root)
+        Dim folder = Path.Combine(root, "pelvovo", "pelvovo Recorder") & "/"
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' Writes iRecorder_Setup.xml with plain values (the program reads plain text as well as
+    ''' AES); attributes are given per element, e.g. "Recorder", "StorePath", "/tmp/x/".
+    ''' </summary>
+    Public Sub WriteSettings(folder As String, ParamArray values As String())
+        Dim elements As New Dictionary(Of String, String) From {{"General", ""}, {"Recorder", ""}, {"Reporting", ""}, {"PBX", ""}, {"MAP", ""}}
+        For i = 0 To values.Length - 1 Step 3
+            elements(values(i)) &= " " & values(i + 1) & "=""" & System.Security.SecurityElement.Escape(values(i + 2)) & """"
+        Next
+        File.WriteAllText(folder & "iRecorder_Setup.xml", "<?xml version=""1.0""?>" & vbLf & "<Setup>" &
+            String.Concat(elements.Select(Function(e) "<" & e.Key & e.Value & "/>")) & "</Setup>")
+    End Sub
+
+    Public Function ErrorLog(folder As String) As String
+        Dim logFile = folder & "iREC_Error_Log.txt"
+        Return If(File.Exists(logFile), File.ReadAllText(logFile), "")
+    End Function
+End Module

@@ -1,0 +1,20 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub StartShowsWindowAndCreatesStoreFolders()
+        Dim settings = NewSettingsFolder()
+        Dim store = settings & "store/"
+        WriteSettings(settings, "Recorder", "StorePath", store, "Recorder", "Rname", "TestRec")
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       PumpUntil(Function() Directory.Exists(store & "LOG"), 20)
+                       Assert.True(main.Visible)
+                       Assert.True(main.ExitBut.Visible AndAlso main.GoKonfig.Visible AndAlso main.MainLog.Visible)
+                       For Each sub1 In {"TMP", "REC", "DEL", "NET", "LOG"}
+                           Assert.True(Directory.Exists(store & sub1), sub1)
+                       Next
+                       Assert.Contains("Final Path= ", ErrorLog(settings))
+                   End Sub)
+    End Sub
+End Class

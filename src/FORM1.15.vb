@@ -17,7 +17,7 @@ Partial Public Class Form1
 
             Dim SearchString As String
             Try
-                SearchString = System.Text.Encoding.Default.GetString(oldContents)
+                SearchString = System.Text.Encoding.GetEncoding(1252).GetString(oldContents)
             Catch ex As Exception 'encoding Error
                 Meldung("Error " & Err.Number.ToString & " in encoding GetString routine", True, True)
                 Exit Sub

@@ -524,15 +524,15 @@ Partial Public Class Form1
 			' hyphen.
 			If InStr(myS, "-") > 0 Then myS = Mid(myS, 1, InStr(myS, "-") - 1)
 			Dim I1 As Double = DateAndTime.Timer
-			' The loop ends only when RepRekur becomes True, which has to happen outside this
-			' method, for example in handlers run by DoEvents.
+			' Waits, still pumping messages, until RepRekur clears or 5 seconds pass, like the
+			' other waits on RepRekur.
 			Do
 				Application.DoEvents()
 				If Val(DateAndTime.Timer) - Val(I1) > 5 Then RepRekur = False
 				' DateAndTime.Timer restarts at midnight, so a negative difference restarts
 				' the measurement.
 				If Val(DateAndTime.Timer) - Val(I1) < 0 Then I1 = DateAndTime.Timer
-			Loop Until RepRekur
+			Loop Until RepRekur = False
 			ReportingT(myS & "&path=" & Wux)
 		Catch myEx As Exception
 			Meldung("Error in sincronize reporting", True, False)

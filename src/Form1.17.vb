@@ -535,7 +535,7 @@ Partial Public Class Form1
             Dim entries As New List(Of String)(
             Directory.EnumerateDirectories(dir))
             For Each rd As String In entries
-                DNam = rd.Substring(rd.LastIndexOf("\") + 1)
+                DNam = IO.Path.GetFileName(rd)
                 ' Only subfolders whose name has 7 characters with "_" in fifth position are
                 ' scanned, e.g. "1234_56". dir & DNam needs MystorePath to end with a backslash.
                 If Len(DNam) = 7 And Mid(DNam, 5, 1) = "_" Then

@@ -229,7 +229,7 @@ Partial Public Class Form1
                             Meldung("Agent List found - Read out Agent names", True, False)
                             ' Releases file number 1 in case an earlier read left it open.
                             FileClose(1)
-                            FileOpen(1, Pfad & "\RECagentList.txt", OpenMode.Input)
+                            FileOpen(1, Pfad & "\RECagentlist.txt", OpenMode.Input)
 
                             Dim uinfo1 As cyraRio.pbx_wsdl.UserInfo
                             Dim inputagent As String

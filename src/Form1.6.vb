@@ -140,6 +140,8 @@ Partial Public Class Form1
     Public Sub RecStart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         On Error Resume Next
         Blink.Enabled = True
+        AddHandler Konfig.NotifyIcon1.MouseClick, AddressOf NotifyIcon1_MouseClick
+        AddHandler Konfig.NotifyIcon1.MouseDoubleClick, AddressOf NotifyIcon1_MouseDoubleClick
         Konfig.MaximumSize = New System.Drawing.Size(911, 706)
         Pfad = Application.StartupPath & "\"
         Dim RECPATH As Boolean = False

@@ -280,7 +280,7 @@ nope:
             Loop While InStr(Nume, "\") <> 0
             Dim txt As String = My.Computer.FileSystem.ReadAllText(MyEncodet)
             txt = AESent(txt)
-            Dim data As Byte() = System.Text.Encoding.Default.GetBytes(txt)
+            Dim data As Byte() = System.Text.Encoding.GetEncoding(1252).GetBytes(txt)
             My.Computer.FileSystem.WriteAllBytes(filename, data, False)
             fehlerort = 1
             My.Computer.FileSystem.DeleteFile(MyEncodet)

@@ -218,7 +218,7 @@ Partial Public Class Konfig
                 If KeepPCAP.Checked = True Then
                     .WriteAttributeString("KeepPCAP", Form1.AESver("ON"))
                 Else
-                    .WriteAttributeString("KeepPcap", Form1.AESver("OFF"))
+                    .WriteAttributeString("KeepPCAP", Form1.AESver("OFF"))
                 End If
                 .WriteAttributeString("AutoClear", Form1.AESver(AutoClear.Text))
                 .WriteAttributeString("AgentGRP", Form1.AESver(AgentGRP.Text))

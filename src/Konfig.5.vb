@@ -244,7 +244,7 @@ Partial Public Class Konfig
         End If
     End Sub
 
-    Private Sub Konfig_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Konfig_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Build.Text = Form1.Build
         ' Places the dialog at the main window's top-left corner.
         Me.Location = New Point(Form1.Location.X, Form1.Location.Y)

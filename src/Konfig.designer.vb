@@ -235,5 +235,5 @@ Partial Class Konfig
     Public Hts As String
     Public CDRHts As String
     Public PlPW As String
-    Public MyDrives As String()
+    Public MyDrives(22) As String
 End Class

@@ -114,7 +114,7 @@ Partial Public Class Form1
             'disconnect the network drive
             With objProc.StartInfo
                 .FileName = "net"
-                .Arguments = String.Format("use " & Drive, nwPath + " /DELETE")
+                .Arguments = String.Format("use {0} /DELETE", Drive)
                 .UseShellExecute = False
                 .CreateNoWindow = True
             End With

@@ -19,17 +19,27 @@
 '   It prints "PbxStub listening on http://127.0.0.1:<port>/" once it accepts requests, then one
 '   line per request.
 '
+' The recorder's settings for it (iRecorder_Setup.xml, values may be plain text):
+'   <PBX PBXip="127.0.0.1:<port>" PBXuser="<pbxUser>" PBXpassw="<pbxPassword>" PBXsoap="<a cn of users.txt>"/>
+'   <Recorder CFPath="/DRIVE/CF0/recordings/" IPAddr="127.0.0.1:<port>" CFuser="<cfUser>" CFpass="<cfPassword>" AgentGRP="<group>" .../>
+'     (CFPath before IPAddr; IPAddr without "/" selects the recorder's CF listing decoder)
+'   <Reporting RepIPadr="127.0.0.1:<port>" RepPath="/report" RepUser="<repUser>" RepPW="<repPassword>" .../>
+'
 ' Data files (UTF-8 text, one entry a line; a line is split at tabs when it has one, else at ";";
 ' empty lines and lines starting with # are skipped; read anew on every request):
 '   users.txt    cn;node;e164;type;guid;groups
 '                node is the node number (nodenum), type ep|executive|gw|trunk|waiting|...,
 '                groups a comma-separated list; an empty guid is made from the cn.
 '                The recorder's agent call number is node & e164 (node "1", e164 "201" -> "1201").
+'                FindUser answers them in name order (case ignored) from the given cn on, inclusive.
 '                Example:  alice;1;201;ep;;Agents,Sales
 '   calls.txt    callid;user;confid;state
 '                the calls of the moment: callid a number, user a cn of users.txt, confid the
 '                conference id (the text before "-" in the recording names <confid>-<n>.pcap),
-'                state "active" or "ended" (also 1/0, true/false). A Poll answers all lines.
+'                state "active" or "ended" (also 1/0, true/false). A Poll waits up to one second
+'                for this file to change since the session's last Poll, then answers all lines.
+'                UserInitialize gives each cn a lasting id (101, 102, ... while the stub runs);
+'                a Poll's CallInfo.user is that id.
 '                Example:  501;alice;4711;active
 '   records.txt  confid;id;time;dir;pbx;alert;duration;ep1_number;ep1_name;ep2_number;ep2_name[;...]
 '                one call record of the reporting server per line (several lines with one confid
@@ -153,10 +163,14 @@ Public Module Program
     End Sub
 
     Public Sub Log(line As String)
-        SyncLock Console.Out
-            Console.WriteLine(DateTime.Now.ToString("HH:mm:ss.fff") & " " & line)
-            Console.Out.Flush()
-        End SyncLock
+        Try
+            SyncLock Console.Out
+                Console.WriteLine(DateTime.Now.ToString("HH:mm:ss.fff") & " " & line)
+                Console.Out.Flush()
+            End SyncLock
+        Catch
+            ' a closed standard output must not end the stub
+        End Try
     End Sub
 
     Public Function Reply(ctx As HttpListenerContext, status As Integer, contentType As String, body As String) As Integer

@@ -1,0 +1,66 @@
+Public Class PbxSessionTests
+
+    Private Const Users As String = "alice;1;201;ep;;Agents" & vbLf & "bob;1;202;ep;;Agents,Sales" & vbLf &
+                                    "carol;1;203;ep;;Sales" & vbLf & "recsoap;1;299;ep;;" & vbLf
+
+    Private Shared Function LoadedAgents(main As cyraRio.Form1) As String()
+        Return Enumerable.Range(0, main.RAgentCNT).Select(Function(i) main.Agent(i, 0) & " " & main.Agent(i, 1)).ToArray()
+    End Function
+
+    Private Shared Sub StartRecorder(pbx As PbxStubHost, settings As String, soapUser As String, body As Action(Of cyraRio.Form1))
+        WriteSettings(settings, pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", soapUser}).ToArray())
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       body(main)
+                       main.LinkCheck.Enabled = False
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SessionLoadsTheGroupsAgentsInDemoMode()
+        Using pbx As New PbxStubHost(47001, Users)
+            Dim settings = NewSettingsFolder()
+            StartRecorder(pbx, settings, "recsoap",
+                          Sub(main)
+                              Assert.True(PumpUntil(Function() main.PBXlink.BackColor = Drawing.Color.GreenYellow, 20))
+                              Assert.Equal({"1201 alice", "1202 bob"}, LoadedAgents(main))
+                              Assert.True(main.DemoMode)
+                              Assert.Contains("PBX: PbxStub Location 127.0.0.1:47001", ErrorLog(settings))
+                          End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AgentListAndUnknownSoapUser()
+        Using pbx As New PbxStubHost(47002, Users)
+            Dim settings = NewSettingsFolder()
+            File.WriteAllText(settings & "RECagentlist.txt", "bob" & vbLf & "carol" & vbLf)
+            StartRecorder(pbx, settings, "recsoap",
+                          Sub(main) Assert.Equal({"1202 bob"}, LoadedAgents(main)))
+            settings = NewSettingsFolder()
+            StartRecorder(pbx, settings, "nobody",
+                          Sub(main)
+                              Assert.Equal(0, main.RAgentCNT)
+                              Assert.Contains("WARNING: Not found SOAP user in PBX!", ErrorLog(settings))
+                          End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PolledCallEntersAndLeavesTheConferenceTable()
+        Using pbx As New PbxStubHost(47003, Users)
+            Dim settings = NewSettingsFolder()
+            StartRecorder(pbx, settings, "recsoap",
+                          Sub(main)
+                              Dim inTable = Function() Enumerable.Range(0, 100).Any(Function(r) main.ZCCR(0, r, 0) = "4711")
+                              File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf)
+                              Assert.True(PumpUntil(inTable, 10))
+                              main.TraceBut.PerformClick()
+                              Assert.Contains("ci.conf:4711 ci.user:" & main.Agent(0, 3) & " ci.call:501", ErrorLog(settings))
+                              File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
+                              Assert.True(PumpUntil(Function() Not inTable(), 10))
+                          End Sub)
+        End Using
+    End Sub
+End Class

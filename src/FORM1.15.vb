@@ -163,7 +163,7 @@ Partial Public Class Form1
         On Error Resume Next
         Dim ldata(30) As String
         Dim nfull As Boolean = False
-        If Not My.Computer.FileSystem.FileExists("iREC_Error_Log.txt") Then
+        If Not My.Computer.FileSystem.FileExists(Pfad & "iREC_Error_Log.txt") Then
             ErrorLog.Items.Add("Error log file empty (not found)")
             Exit Sub
         End If
@@ -181,7 +181,7 @@ Partial Public Class Form1
         End While
         FileClose(2)
         ErrorLog.Items.Clear()
-        If eonr = 0 Then
+        If ldata(0) = "" Then
             ErrorLog.Items.Add("No records")
             Exit Sub
         End If

@@ -400,7 +400,7 @@ Partial Public Class Form1
     Private Sub MyHelp_Click(sender As Object, e As EventArgs) Handles MyHelp.Click
         On Error Resume Next
         Dim Target As String = "http://wiki.pelvovo.com/index.php?title=Reference10:Concept_Voice_Recorder"
-        Process.Start(Target)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Target & """") Else Process.Start(Target)
     End Sub
 
     Private Sub MOFF_Click(sender As Object, e As EventArgs) Handles MOFF.Click

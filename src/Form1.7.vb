@@ -236,6 +236,10 @@ nope:
         End Try
     End Sub
 
+    Private Sub RHeader_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RHeader.MouseDown
+        mouseOffset = New Point(-e.X - RHeader.Left, -e.Y - RHeader.Top)
+    End Sub
+
     Private Sub RHeader_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RHeader.MouseMove
         If e.Button = MouseButtons.Left Then
             Dim tmp As Point = Control.MousePosition

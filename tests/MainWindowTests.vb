@@ -1,0 +1,62 @@
+Imports System.Drawing
+Imports System.Reflection
+
+Public Class MainWindowTests
+
+    ''' <summary>
+    ''' ExitBut answered "No" keeps the window and saves its position; the Yes path ends the
+    ''' process with End, so the counter is saved by the routine it calls before that
+    ''' (NrRecSchreiben). The next start opens at the saved position with the saved counter.
+    ''' </summary>
+    <Fact>
+    Public Sub ExitSavesPositionAndCounterForNextStart()
+        Dim settings = NewSettingsFolder()
+        WriteSettings(settings, "Recorder", "StorePath", settings & "store/")
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       main.Location = New Point(123, 45)
+                       main.TotRec.Text = "0000042"
+                       Dim answer As New Windows.Forms.Timer With {.Interval = 100}
+                       AddHandler answer.Tick, Sub()
+                                                   For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "pelvovo Recording Tool").ToList()
+                                                       dialog.DialogResult = DialogResult.No
+                                                   Next
+                                               End Sub
+                       answer.Start()
+                       main.ExitBut.PerformClick()
+                       answer.Dispose()
+                       Assert.True(main.Visible)
+                       GetType(cyraRio.Form1).GetMethod("NrRecSchreiben", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing)
+                   End Sub)
+        Assert.Equal({"123", "45"}, File.ReadAllLines(settings & "RecorderPos.txt").Select(Function(l) l.Trim()))
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       Assert.Equal(New Point(123, 45), main.Location)
+                       Assert.Equal("0000042", main.TotRec.Text)
+                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Last20 reads the error log in the settings folder (not the working folder) and keeps its
+    ''' last 31 lines, also when the log holds a whole multiple of 31 lines.
+    ''' </summary>
+    <Fact>
+    Public Sub Last20ShowsTheLastLinesMeldungWrote()
+        Dim settings = NewSettingsFolder()
+        WriteSettings(settings, "Recorder", "StorePath", settings & "store/")
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       Dim lines As String()
+                       Do
+                           main.Meldung("test line", True, False)
+                           lines = File.ReadAllLines(settings & "iREC_Error_Log.txt")
+                       Loop Until lines.Length Mod 31 = 0
+                       main.Last20.PerformClick()
+                       Assert.Equal(lines.Skip(lines.Length - 31), main.ErrorLog.Items.Cast(Of Object).Select(Function(i) i.ToString()))
+                       Assert.EndsWith(" test line", lines.Last())
+                   End Sub)
+    End Sub
+End Class

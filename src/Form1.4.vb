@@ -443,10 +443,11 @@ Partial Public Class Form1
             Catch ex As Exception
                 Meldung("Try to connect PBX (catch) " & pbxUrl, False, False)
                 ' The old session is ended first, followed by a wait of just over a second.
-                ' pbxSession 0 then makes the next attempt open a new session.
+                ' pbxSession 0 then makes the next attempt open a new session. A PBX that no
+                ' longer answers fails the End too; the switch to the standby PBX below still runs.
                 If pbxSession > 0 Then
                     Meldung(Date.Now & " Try to shoot down session " & pbxSession.ToString, True, False)
-                    pbxTimer.End(pbxSession)
+                    Try : pbxTimer.End(pbxSession) : Catch : End Try
 
                     Delay = Microsoft.VisualBasic.Timer ' Set Const for Delay Time (Sekunden) 
                     Do

@@ -7,8 +7,8 @@ Public Class PbxSessionTests
         Return Enumerable.Range(0, main.RAgentCNT).Select(Function(i) main.Agent(i, 0) & " " & main.Agent(i, 1)).ToArray()
     End Function
 
-    Private Shared Sub StartRecorder(pbx As PbxStubHost, settings As String, soapUser As String, body As Action(Of cyraRio.Form1))
-        WriteSettings(settings, pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", soapUser}).ToArray())
+    Private Shared Sub StartRecorder(pbx As PbxStubHost, settings As String, soapUser As String, body As Action(Of cyraRio.Form1), ParamArray extra As String())
+        WriteSettings(settings, pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", soapUser}).Concat(extra).ToArray())
         OnUiThread(Sub()
                        Dim main = cyraRio.My.MyProject.Forms.Form1
                        main.Show()
@@ -61,6 +61,22 @@ Public Class PbxSessionTests
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
                               Assert.True(PumpUntil(Function() Not inTable(), 10))
                           End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StoppedPbxSwitchesToTheStandby()
+        Using standby As New PbxStubHost(47005, Users)
+            Dim pbx As New PbxStubHost(47004, Users)
+            Dim settings = NewSettingsFolder()
+            StartRecorder(pbx, settings, "recsoap",
+                          Sub(main)
+                              pbx.Dispose()
+                              Assert.True(PumpUntil(Function() main.PBXlink.BackColor = Drawing.Color.Red, 20))
+                              Assert.True(PumpUntil(Function() main.LedStbPBX.BackColor = Drawing.Color.GreenYellow AndAlso
+                                                        main.PBXlink.BackColor = Drawing.Color.GreenYellow, 40))
+                              Assert.Contains("PBX: PbxStub Location 127.0.0.1:47005", ErrorLog(settings))
+                          End Sub, "PBX", "StbyPBX", "127.0.0.1:47005")
         End Using
     End Sub
 End Class

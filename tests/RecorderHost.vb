@@ -1,3 +1,6 @@
+' The tests share process-wide state (XDG_CONFIG_HOME, ports, the working folder): one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs the recorder's own forms in the test process: each call gets a fresh UI thread, so the
 ''' default instances (Form1, Konfig) are new, as at a program start. The settings folder is the

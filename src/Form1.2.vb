@@ -188,6 +188,7 @@ Partial Public Class Form1
                 Meldung("No connection to server" & Err.ToString, True, False)
                 LinkOK = False
                 ReclinkDown()
+                Exit Do ' this link is down: LinkCheck connects anew and starts the next reader thread
             End Try
         Loop
     End Sub

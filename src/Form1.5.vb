@@ -160,6 +160,7 @@ Partial Public Class Form1
                     Next
                 End If
                 Dim [String] As String = con.streamr.ReadLine 'wait for a new message
+                If [String] Is Nothing Then Throw New IOException() ' the player has closed the link: removed below like a broken one
 
                 Select Case Mid([String], 8, 2)
                     Case "SP"

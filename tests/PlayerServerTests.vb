@@ -1,0 +1,209 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+
+''' <summary>
+''' Job 9 (player server on OWNTCP:PlayerPort) and job 10 (link to the external application),
+''' played through real sockets against the recorder's own Form1. Ports 47200-47299.
+''' </summary>
+Public Class PlayerServerTests
+
+    ''' <summary>One end of a line link; lines are read on a background thread.</summary>
+    Private Class LineClient
+        Private ReadOnly writer As StreamWriter
+        Private ReadOnly lines As New Concurrent.BlockingCollection(Of String)
+        Public ReadOnly Client As TcpClient
+
+        Sub New(c As TcpClient)
+            Client = c
+            writer = New StreamWriter(c.GetStream()) With {.AutoFlush = True}
+            Dim reader As New StreamReader(c.GetStream())
+            Dim th As New Thread(Sub()
+                                     Try
+                                         Dim l = reader.ReadLine()
+                                         While l IsNot Nothing
+                                             lines.Add(l)
+                                             l = reader.ReadLine()
+                                         End While
+                                     Catch
+                                     End Try
+                                 End Sub) With {.IsBackground = True}
+            th.Start()
+        End Sub
+
+        Shared Function Player(port As Integer, nick As String) As LineClient
+            Dim p As New LineClient(New TcpClient("127.0.0.1", port))
+            p.Send(nick)
+            Return p
+        End Function
+
+        Sub Send(line As String)
+            writer.WriteLine(line)
+        End Sub
+
+        ''' <summary>Pumps the UI until a line starting with prefix (and holding part) comes; others are passed over.</summary>
+        Function Expect(prefix As String, Optional part As String = "") As String
+            Dim found As String = Nothing
+            PumpUntil(Function()
+                          Dim l As String = Nothing
+                          While found Is Nothing AndAlso lines.TryTake(l)
+                              If l.StartsWith(prefix) AndAlso l.Contains(part) Then found = l
+                          End While
+                          Return found IsNot Nothing
+                      End Function, 10)
+            Assert.True(found IsNot Nothing, "no line " & prefix)
+            Return found
+        End Function
+    End Class
+
+    Private Shared Function StartRecorder(port As Integer, store As String) As cyraRio.Form1
+        Dim settings = NewSettingsFolder()
+        WriteSettings(settings, "General", "PlayerPort", port.ToString, "General", "OWNTCP", "127.0.0.1",
+                      "General", "HTTPSpw", "secret", "Recorder", "StorePath", store, "Recorder", "Rname", "R1")
+        Dim main = cyraRio.My.MyProject.Forms.Form1
+        main.Show()
+        Assert.True(PumpUntil(Function() main.reclin.BackColor = System.Drawing.Color.GreenYellow, 20), "player listener not started")
+        Return main
+    End Function
+
+    ''' <summary>
+    ''' Stops the player port the way the program's own stop does (Anhalten -> CloseAdapter, here
+    ''' without its End) and waits for the listener thread to end, so no foreground thread is left.
+    ''' </summary>
+    Private Shared Sub StopListener(main As cyraRio.Form1)
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        GetType(cyraRio.Form1).GetMethod("CloseAdapter", flags).Invoke(main, Nothing)
+        Dim listener = DirectCast(GetType(cyraRio.Form1).GetField("mainthread", flags).GetValue(main), Thread)
+        Assert.True(listener.Join(5000), "listener thread still running")
+    End Sub
+
+    <Fact>
+    Public Sub PlayerCommandsAreAnsweredAndStatusGoesToEveryPlayer()
+        Dim store = Path.Combine(Path.GetTempPath(), "player-store-" & Guid.NewGuid().ToString("N")) & "/"
+        Dim month = store & "2024_05/"
+        Directory.CreateDirectory(month)
+        File.WriteAllText(month & "31_05_2024_10-22_1234.wav", "RIFF")       ' old name order, renamed by SD
+        Dim rec = "2024_05_31_11-00_5678"
+        File.WriteAllBytes(month & rec & ".mp3", {73, 68, 51, 0, 255})
+        File.WriteAllText(month & rec & ".xml", "<rec/>")
+        OnUiThread(Sub()
+                       Dim main = StartRecorder(47201, store)
+                       main.SynchTimer.Enabled = False ' no main loop: it would take up the DEL marker and change counters
+                       Try
+                           Dim a = LineClient.Player(47201, "PlayerA")
+                           a.Expect("iREC:00")
+                           Dim b = LineClient.Player(47201, "PlayerB")
+                           b.Expect("iREC:00")
+
+                           a.Send("iPLAY00SPsecret") : a.Expect("iREC:SPOK")
+                           a.Send("iPLAY00ER") : a.Expect("iREC:01")
+                           a.Send("iPLAY00SL") : a.Expect("iREC:SL2024_05")
+                           a.Send("iPLAY00SD2024_05*") : a.Expect("iREC:SD2024_05_31_10-22_1234.wav")
+                           a.Send("iPLAY00SF" & rec & ".mp3") : a.Expect(Convert.ToBase64String({73, 68, 51, 0, 255}))
+                           a.Send("iPLAY00TN" & rec & ".txtXXXcall back") : a.Send("iPLAY00SX" & rec & ".xml")
+                           a.Expect("iREC:SX" & rec & ".xml<rec/>")
+                           a.Expect("iREC:SN" & rec & ".xmlcall back")
+                           a.Send("iPLAY00SI" & rec & ".mp3") : a.Expect("iREC:SI0000000005")
+                           a.Send("iPLAY00TLplayed it") : a.Send("iPLAY00de" & rec & ".mp3")
+                           a.Send("iPLAY00TA" & rec & ".mp3 ! 123456")
+                           main.Doblinken = True
+                           a.Send("iPLAY00AR") : a.Send("iPLAY00KA") : a.Expect("iREC:00NN")
+                           Assert.Contains(",PlayerA,played it", File.ReadAllText(store & "LOG/PlayerLog.txt"))
+                           Assert.True(File.Exists(store & "DEL/PlayerA&de" & rec & ".mp3"))
+                           Assert.True(File.Exists(month & rec & "T123456.mp3"))
+
+                           ' a counter change and a line from the application reach both players
+                           main.AccCNT.Text = "0042"
+                           a.Expect("iREC:00", "0042") : b.Expect("iREC:00", "0042")
+                           main.SendToPL(1) = "APP:hello"
+                           b.Send("iPLAY00KA")
+                           a.Expect("APP:hello") : b.Expect("APP:hello")
+
+                           a.Client.Close() : b.Client.Close()
+                       Finally
+                           StopListener(main)
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WrongPasswordAndALeavingPlayerLeaveTheOthersServed()
+        Dim store = Path.Combine(Path.GetTempPath(), "player-store-" & Guid.NewGuid().ToString("N")) & "/"
+        OnUiThread(Sub()
+                       Dim main = StartRecorder(47202, store)
+                       Try
+                           Dim a = LineClient.Player(47202, "PlayerA")
+                           a.Expect("iREC:00")
+                           a.Send("iPLAY00SPwrong") : a.Expect("iREC:SPNOK")
+
+                           Dim b = LineClient.Player(47202, "PlayerB")
+                           b.Expect("iREC:00")
+                           b.Client.Close()
+                           Assert.True(PumpUntil(Function() main.JobBuffer.Items.Contains("CLRPlayerB"), 10), "leaving player not removed")
+                           a.Send("iPLAY00ER") : a.Expect("iREC:01")
+                           Dim c = LineClient.Player(47202, "PlayerC")
+                           c.Expect("iREC:00")
+                           c.Send("iPLAY00KA") : c.Expect("iREC:00")
+
+                           a.Client.Close() : c.Client.Close()
+                       Finally
+                           StopListener(main)
+                       End Try
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ApplicationLinkSendsNameKeepAliveMessagesAndComesBack()
+        Dim settings = NewSettingsFolder()
+        WriteSettings(settings, "Recorder", "StorePath", settings & "store/", "Recorder", "Rname", "R1",
+                      "Recorder", "AppRadioTCP", "ON", "Recorder", "AppIPadr", "127.0.0.1", "Recorder", "AppPort", "47210",
+                      "Recorder", "AgentGRP", "Agents")
+        Dim app As New TcpListener(IPAddress.Loopback, 47210)
+        app.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        app.Start()
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       ' LinkCheck handles the link every KeepAlive + 1 ticks; the counter is set so the next tick does.
+                       Dim accepted As Task(Of TcpClient) = app.AcceptTcpClientAsync()
+                       PumpUntil(Function()
+                                     If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
+                                     Return accepted.IsCompleted
+                                 End Function, 20)
+                       Dim link As New LineClient(accepted.Result)
+                       link.Expect("R1")
+                       main.RecKeepAlive = main.KeepAlive
+                       link.Expect("RecKA")
+
+                       main.Agent(0, 0) = "alice" : main.Agent(0, 1) = "1201" : main.Agent(0, 4) = "77" : main.Agent(0, 6) = "True"
+                       main.RAgentCNT = 0
+                       main.NPcapCheck()
+                       link.Expect("!FRST!alice!77!1201")
+
+                       link.Send("iREC:99to players")
+                       Assert.True(PumpUntil(Function() main.SendToPL.Contains("iREC:99to players"), 10), "line not handed to the players")
+
+                       ' the server goes away and comes back: the recorder connects again
+                       link.Client.Close()
+                       app.Stop()
+                       app = New TcpListener(IPAddress.Loopback, 47210)
+                       app.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+                       app.Start()
+                       accepted = app.AcceptTcpClientAsync()
+                       PumpUntil(Function()
+                                     If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
+                                     Return accepted.IsCompleted
+                                 End Function, 20)
+                       link = New LineClient(accepted.Result)
+                       link.Expect("R1")
+
+                       ' ends the reader threads: server gone, the next tick replaces the client
+                       link.Client.Close()
+                       app.Stop()
+                       Assert.True(PumpUntil(Function()
+                                                 If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
+                                                 Return main.tx.ThreadState = Threading.ThreadState.Stopped AndAlso main.tx2.ThreadState = Threading.ThreadState.Stopped
+                                             End Function, 20), "link reader threads still running")
+                   End Sub)
+    End Sub
+End Class

@@ -152,58 +152,65 @@ Public Class PlayerServerTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Pumps until the recorder has connected to app. LinkCheck handles the link every KeepAlive + 1
+    ''' ticks; the counter is set so that the next tick does.
+    ''' </summary>
+    Private Shared Function LinkFromRecorder(main As cyraRio.Form1, app As TcpListener) As LineClient
+        Dim accepted = app.AcceptTcpClientAsync()
+        PumpUntil(Function()
+                      If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
+                      Return accepted.IsCompleted
+                  End Function, 20)
+        Assert.True(accepted.IsCompleted, "recorder did not connect")
+        Return New LineClient(accepted.Result)
+    End Function
+
+    Private Shared Function AppServer() As TcpListener
+        Dim app As New TcpListener(IPAddress.Loopback, 47210)
+        app.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        app.Start()
+        Return app
+    End Function
+
     <Fact>
     Public Sub ApplicationLinkSendsNameKeepAliveMessagesAndComesBack()
         Dim settings = NewSettingsFolder()
         WriteSettings(settings, "Recorder", "StorePath", settings & "store/", "Recorder", "Rname", "R1",
                       "Recorder", "AppRadioTCP", "ON", "Recorder", "AppIPadr", "127.0.0.1", "Recorder", "AppPort", "47210",
                       "Recorder", "AgentGRP", "Agents")
-        Dim app As New TcpListener(IPAddress.Loopback, 47210)
-        app.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-        app.Start()
+        Dim app = AppServer()
+        Dim link As LineClient = Nothing
         OnUiThread(Sub()
                        Dim main = cyraRio.My.MyProject.Forms.Form1
                        main.Show()
-                       ' LinkCheck handles the link every KeepAlive + 1 ticks; the counter is set so the next tick does.
-                       Dim accepted As Task(Of TcpClient) = app.AcceptTcpClientAsync()
-                       PumpUntil(Function()
-                                     If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
-                                     Return accepted.IsCompleted
-                                 End Function, 20)
-                       Dim link As New LineClient(accepted.Result)
-                       link.Expect("R1")
-                       main.RecKeepAlive = main.KeepAlive
-                       link.Expect("RecKA")
+                       Try
+                           link = LinkFromRecorder(main, app)
+                           link.Expect("R1")
+                           main.RecKeepAlive = main.KeepAlive
+                           link.Expect("RecKA")
 
-                       main.Agent(0, 0) = "alice" : main.Agent(0, 1) = "1201" : main.Agent(0, 4) = "77" : main.Agent(0, 6) = "True"
-                       main.RAgentCNT = 0
-                       main.NPcapCheck()
-                       link.Expect("!FRST!alice!77!1201")
+                           main.Agent(0, 0) = "alice" : main.Agent(0, 1) = "1201" : main.Agent(0, 4) = "77" : main.Agent(0, 6) = "True"
+                           main.RAgentCNT = 0
+                           main.NPcapCheck() ' the main loop's step that tells the application of a new agent call
+                           link.Expect("!FRST!alice!77!1201")
 
-                       link.Send("iREC:99to players")
-                       Assert.True(PumpUntil(Function() main.SendToPL.Contains("iREC:99to players"), 10), "line not handed to the players")
+                           link.Send("iREC:99to players")
+                           Assert.True(PumpUntil(Function() main.SendToPL.Contains("iREC:99to players"), 10), "line not handed to the players")
 
-                       ' the server goes away and comes back: the recorder connects again
-                       link.Client.Close()
-                       app.Stop()
-                       app = New TcpListener(IPAddress.Loopback, 47210)
-                       app.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-                       app.Start()
-                       accepted = app.AcceptTcpClientAsync()
-                       PumpUntil(Function()
-                                     If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
-                                     Return accepted.IsCompleted
-                                 End Function, 20)
-                       link = New LineClient(accepted.Result)
-                       link.Expect("R1")
-
-                       ' ends the reader threads: server gone, the next tick replaces the client
-                       link.Client.Close()
-                       app.Stop()
-                       Assert.True(PumpUntil(Function()
-                                                 If main.RecKeepAlive < main.KeepAlive Then main.RecKeepAlive = main.KeepAlive
-                                                 Return main.tx.ThreadState = Threading.ThreadState.Stopped AndAlso main.tx2.ThreadState = Threading.ThreadState.Stopped
-                                             End Function, 20), "link reader threads still running")
+                           ' the server goes away and comes back: the recorder connects again
+                           link.Client.Close()
+                           app.Stop()
+                           app = AppServer()
+                           link = LinkFromRecorder(main, app)
+                           link.Expect("R1")
+                       Finally
+                           ' server gone: each link reader thread ends (they are foreground threads)
+                           If link IsNot Nothing Then link.Client.Close()
+                           app.Stop()
+                           Dim ended = Function(t As Thread) (t.ThreadState And (Threading.ThreadState.Stopped Or Threading.ThreadState.Unstarted)) <> 0
+                           Assert.True(PumpUntil(Function() ended(main.tx) AndAlso ended(main.tx2), 10), "link reader threads still running")
+                       End Try
                    End Sub)
     End Sub
 End Class

@@ -13,7 +13,6 @@ Public Class PbxSessionTests
                        Dim main = cyraRio.My.MyProject.Forms.Form1
                        main.Show()
                        body(main)
-                       main.LinkCheck.Enabled = False
                    End Sub)
     End Sub
 
@@ -55,7 +54,7 @@ Public Class PbxSessionTests
                           Sub(main)
                               Dim inTable = Function() Enumerable.Range(0, 100).Any(Function(r) main.ZCCR(0, r, 0) = "4711")
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf)
-                              Assert.True(PumpUntil(inTable, 10))
+                              Assert.True(PumpUntil(inTable, 10), "call in table")
                               main.TraceBut.PerformClick()
                               Assert.Contains("ci.conf:4711 ci.user:" & main.Agent(0, 3) & " ci.call:501", ErrorLog(settings))
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
@@ -76,7 +75,11 @@ Public Class PbxSessionTests
                               Assert.True(PumpUntil(Function() main.LedStbPBX.BackColor = Drawing.Color.GreenYellow AndAlso
                                                         main.PBXlink.BackColor = Drawing.Color.GreenYellow, 40))
                               Assert.Contains("PBX: PbxStub Location 127.0.0.1:47005", ErrorLog(settings))
+                              ' The old PBX back, so that its poll client stops failing at full speed.
+                              pbx = New PbxStubHost(47004, Users)
+                              PumpUntil(Function() False, 2)
                           End Sub, "PBX", "StbyPBX", "127.0.0.1:47005")
+            pbx.Dispose()
         End Using
     End Sub
 End Class

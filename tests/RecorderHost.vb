@@ -2,25 +2,45 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs the recorder's own forms in the test process: each call gets a fresh UI thread, so the
-''' default instances (Form1, Konfig) are new, as at a program start. The settings folder is the
+''' Runs the recorder's own forms in the test process, on one UI thread; each body gets new
+''' default instances (Form1, Konfig), as at a program start. The settings folder is the
 ''' one the program itself picks without RECPATH: ApplicationData\pelvovo\pelvovo Recorder\.
 ''' </summary>
 Public Module RecorderHost
 
-    ''' <summary>Runs body on a new STA thread and rethrows what it threw.</summary>
+    Private ReadOnly work As New System.Collections.Concurrent.BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    ''' <summary>
+    ''' Runs body on the tests' one UI thread (Mono's WindowsFormsSynchronizationContext posts to the
+    ''' first UI thread of the process) and rethrows what it threw. The default Form1 and Konfig are
+    ''' disposed afterwards, so the next body gets new ones, as at a program start.
+    ''' </summary>
     Public Sub OnUiThread(body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      For Each job In work.GetConsumingEnumerable()
+                                          job()
+                                      Next
+                                  End Sub) With {.IsBackground = True}
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.Start()
+        End If
         Dim failure As Exception = Nothing
-        Dim th As New Thread(Sub()
-                                 Try
-                                     body()
-                                 Catch ex As Exception
-                                     failure = ex
-                                 End Try
-                             End Sub)
-        th.SetApartmentState(ApartmentState.STA)
-        th.Start()
-        If Not th.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("UI thread still running")
+        Dim done As New ManualResetEventSlim()
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         Dim forms = cyraRio.My.MyProject.Forms
+                         If forms.m_Form1 IsNot Nothing Then forms.m_Form1.Dispose()
+                         If forms.m_Konfig IsNot Nothing Then forms.m_Konfig.Dispose()
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("UI thread still running")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 

@@ -545,7 +545,9 @@ Partial Public Class Form1
                         FileDetect.Text = My.Computer.FileSystem.GetFiles(dir & DNam, FileIO.SearchOption.SearchTopLevelOnly, "*.pcap").Count.ToString("0000")
                         For Each fi In My.Computer.FileSystem.GetFiles(dir & DNam, FileIO.SearchOption.SearchTopLevelOnly, "*.pcap")
                             Meldung(fi, False, False)
-                            Konvert(fi)
+                            ' Konvert takes the file name after the last "\", as GetFiles gives
+                            ' it on Windows; under Mono the name follows a "/".
+                            Konvert(dir & DNam & "\" & IO.Path.GetFileName(fi))
                         Next
                     Catch ex As Exception
                         Meldung("Error " & Err.Number.ToString & " in Looping File " & fi, True, False)

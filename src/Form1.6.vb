@@ -294,7 +294,7 @@ Partial Public Class Form1
                 Panel6.Visible = True
             End If
 
-            SysStatus.Text = SysStatus.Text & " MODE"
+            SysStatus.Text = SysStatus.Text & "MODE"
             RECSTD.BackColor = Color.Gray
             REDRND.BackColor = Color.Gray
             RECTCR.BackColor = Color.Gray

@@ -1,0 +1,153 @@
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>
+''' Jobs 11-13: slave recorders (SlaveView rows), converter mode (WorkAsConverter) and
+''' player-server mode (WorkAsHttp), each from the recorder's start through Form1's own code.
+''' Ports 47600-47699.
+''' </summary>
+Public Class ModesTests
+
+    Private Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
+
+    ''' <summary>Writes the settings (extraXml, e.g. a SLAVE element, before MAP), starts Form1, runs body, closes it.</summary>
+    Private Shared Sub WithRecorder(settings As String, extraXml As String, body As Action(Of cyraRio.Form1), ParamArray values As String())
+        WriteSettings(settings, values)
+        File.WriteAllText(settings & "iRecorder_Setup.xml", File.ReadAllText(settings & "iRecorder_Setup.xml").Replace("<MAP", extraXml & "<MAP"))
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       Try
+                           body(main)
+                       Finally
+                           main.Dispose()
+                       End Try
+                   End Sub)
+    End Sub
+
+    ''' <summary>A second PBX stand-in as the slave, with its own CF user and password.</summary>
+    Private Shared Function StartSlavePbx(port As Integer, dataDir As String) As Process
+        Directory.CreateDirectory(dataDir & "cf")
+        File.WriteAllText(dataDir & "users.txt", "")
+        Dim stub = Process.Start(New ProcessStartInfo("mono", "PbxStub.exe " & port & " """ & dataDir & """ spbx spbxp slaveu slavep") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
+        Do
+            Dim line = stub.StandardOutput.ReadLine()
+            If line Is Nothing Then Throw New InvalidOperationException("slave PbxStub did not start")
+            If line.StartsWith("PbxStub listening") Then Exit Do
+        Loop
+        stub.StandardOutput.ReadToEndAsync()
+        Return stub
+    End Function
+
+    ''' <summary>
+    ''' A slave row whose from/to window is closed now and whose last fetch is long past: a pass
+    ''' leaves its recording alone; ReadSlave with the slave chosen fetches it at the next pass
+    ''' and stores it like the master's (record from the master's reporting, store, report, delete).
+    ''' </summary>
+    <Fact>
+    Public Sub SlaveIsFetchedOnReadSlaveOutsideItsWindow()
+        Using pbx As New PbxStubHost(47600, "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf)
+            Dim slaveDir = pbx.DataDir & "slave/"
+            Dim slave = StartSlavePbx(47601, slaveDir)
+            Try
+                File.WriteAllText(pbx.DataDir & "records.txt", "4721;4721;" & Date.Now.ToString("dd.MM.yyyy") & " 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob" & vbLf)
+                Dim pcap = slaveDir & "cf/4721-0123456789abc-1.pcap"
+                File.Copy(Data & "call1_pcmu_tones.pcap", pcap)
+                Dim minute = Date.Now.Hour * 60 + Date.Now.Minute
+                Dim hhmm = Function(m As Integer) ((m Mod 1440) \ 60).ToString("00") & ((m Mod 1440) Mod 60).ToString("00")
+                Dim settings = NewSettingsFolder()
+                WithRecorder(settings, "<SLAVE SlaveNr=""1"" Sname=""S1"" Sipadd=""127.0.0.1:47601"" Suser=""slaveu"" SPW=""slavep"" SPath=""/DRIVE/CF0/recordings/"" " &
+                                       "Shttps=""OFF"" Sinterval=""1"" Sfrom=""" & hhmm(minute + 120) & """ Sto=""" & hhmm(minute + 180) & """ Last=""" & Date.Now.AddHours(-1).ToString() & """/>",
+                    Sub(main)
+                        main.SynchTimer.Enabled = False
+                        main.NPcapCheck()
+                        Assert.True(File.Exists(pcap), "not fetched outside the window")
+                        main.SlaveCombo.Text = "S1"
+                        main.ReadSlave.PerformClick()
+                        Assert.Equal("Wait", main.ReadSlave.Text)
+                        main.NPcapCheck()
+                        Assert.False(File.Exists(pcap), "deleted at the slave")
+                        Assert.Equal("Read", main.ReadSlave.Text)
+                        Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+                        Assert.Single(stored)
+                        Assert.EndsWith("_1201.i.0301234567_5_4721-0123456789abc.mp3", stored(0))
+                        Assert.Equal("4721" & vbTab & stored(0), File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
+                    End Sub,
+                    pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
+            Finally
+                slave.Kill()
+                slave.WaitForExit()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Converter mode: a pcap in a month folder of the store becomes the configured mp3 in place
+    ''' on the main loop's tick and the pcap goes; a pcap in another folder is left alone.
+    ''' </summary>
+    <Fact>
+    Public Sub ConverterModeConvertsPcapsInTheMonthFolders()
+        Dim settings = NewSettingsFolder()
+        Dim month = settings & "store/2024_05/"
+        Directory.CreateDirectory(month)
+        Directory.CreateDirectory(settings & "store/other")
+        File.Copy(Data & "call2_pcma_speech.pcap", month & "call2.pcap")
+        File.Copy(Data & "call2_pcma_speech.pcap", settings & "store/other/call2.pcap")
+        WithRecorder(settings, "",
+            Sub(main)
+                Assert.Equal("CONVERTER MODE", main.SysStatus.Text)
+                Assert.True(PumpUntil(Function() Not File.Exists(month & "call2.pcap"), 20), "pcap converted")
+                Dim audio = File.ReadAllBytes(month & "call2.mp3")
+                Assert.True(audio.Length > 4000 AndAlso audio(0) = &HFF AndAlso (audio(1) And &HE0) = &HE0, "MPEG audio")
+                Assert.True(File.Exists(settings & "store/other/call2.pcap"))
+                Assert.DoesNotContain("Error", ErrorLog(settings))
+            End Sub, "General", "WorkAsConverter", "ON", "Recorder", "StorePath", settings & "store/")
+    End Sub
+
+    ''' <summary>
+    ''' Player-server mode: no PBX link is tried; a player connects, is listed with the time it came,
+    ''' is answered (ending in iREC:ED), and is dropped from the list when it leaves.
+    ''' </summary>
+    <Fact>
+    Public Sub PlayerServerModeListsPlayersOnline()
+        Dim pbx As New TcpListener(IPAddress.Loopback, 47611)
+        pbx.Start()
+        Dim settings = NewSettingsFolder()
+        Try
+            WithRecorder(settings, "",
+                Sub(main)
+                    Assert.Equal("PLAYER SERVER MODE", main.SysStatus.Text)
+                    Assert.True(PumpUntil(Function() main.reclin.BackColor = Drawing.Color.GreenYellow, 10), "player port open")
+                    Dim online = Function() main.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+                    Using player As New TcpClient("127.0.0.1", 47610)
+                        Dim w As New StreamWriter(player.GetStream()) With {.AutoFlush = True}
+                        Dim before = Date.Now.AddSeconds(-1)
+                        w.WriteLine("PlayerA")
+                        Assert.True(PumpUntil(Function() online().Contains("PlayerA"), 10), "player listed")
+                        Dim since = CDate(main.ListView1.Items(0).SubItems(1).Text)
+                        Assert.InRange(since, before, Date.Now.AddSeconds(1))
+                        w.WriteLine("iPLAY00KA")
+                        Dim got = ""
+                        Assert.True(PumpUntil(Function()
+                                                  While player.Available > 0
+                                                      Dim buf(player.Available - 1) As Byte
+                                                      got &= Text.Encoding.ASCII.GetString(buf, 0, player.GetStream().Read(buf, 0, buf.Length))
+                                                  End While
+                                                  Return got.Contains("iREC:ED")
+                                              End Function, 10), "answered: " & got)
+                        Assert.Contains("iREC:00", got)
+                    End Using
+                    Assert.True(PumpUntil(Function() online().Length = 0, 10), "player dropped")
+                    Assert.False(pbx.Pending(), "PBX link tried")
+                    Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                    GetType(cyraRio.Form1).GetMethod("CloseAdapter", flags).Invoke(main, Nothing)
+                    Assert.True(DirectCast(GetType(cyraRio.Form1).GetField("mainthread", flags).GetValue(main), Thread).Join(5000), "listener ended")
+                End Sub, "General", "WorkAsHttp", "ON", "General", "PlayerPort", "47610", "General", "OWNTCP", "127.0.0.1",
+                "Recorder", "StorePath", settings & "store/", "PBX", "PBXip", "127.0.0.1:47611", "Recorder", "IPAddr", "127.0.0.1:47611")
+        Finally
+            pbx.Stop()
+        End Try
+    End Sub
+
+End Class

@@ -102,7 +102,9 @@ Partial Public Class Form1
                 ' from an earlier round.
                 ReportingOK = True
                 ReportingT("1")
-                If ReportingOK = True Then
+                ' ReportingT gets "" from GrabResponse when the server does not answer, and keeps
+                ' that answer in myDBGstring; only a ping failure or an exception clears ReportingOK.
+                If ReportingOK = True And myDBGstring <> "" Then
                     Meldung("Reporting Link o.k.", False, False)
                     SysStatus.Text = "Reporting Link o.k."
                     CDRlamp.BackColor = Color.GreenYellow

@@ -25,21 +25,6 @@ Public Class ModesTests
                    End Sub)
     End Sub
 
-    ''' <summary>A second PBX stand-in as the slave, with its own CF user and password.</summary>
-    Private Shared Function StartSlavePbx(port As Integer, dataDir As String) As Process
-        Directory.CreateDirectory(dataDir & "cf")
-        File.WriteAllText(dataDir & "users.txt", "")
-        Dim stub = Process.Start(New ProcessStartInfo("mono", "PbxStub.exe " & port & " """ & dataDir & """ spbx spbxp slaveu slavep") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
-        Do
-            Dim line = stub.StandardOutput.ReadLine()
-            If line Is Nothing Then Throw New InvalidOperationException("slave PbxStub did not start")
-            If line.StartsWith("PbxStub listening") Then Exit Do
-        Loop
-        stub.StandardOutput.ReadToEndAsync()
-        Return stub
-    End Function
-
     ''' <summary>
     ''' A slave row whose from/to window is closed now and whose last fetch is long past: a pass
     ''' leaves its recording alone; ReadSlave with the slave chosen fetches it at the next pass
@@ -48,11 +33,9 @@ Public Class ModesTests
     <Fact>
     Public Sub SlaveIsFetchedOnReadSlaveOutsideItsWindow()
         Using pbx As New PbxStubHost(47600, "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf)
-            Dim slaveDir = pbx.DataDir & "slave/"
-            Dim slave = StartSlavePbx(47601, slaveDir)
-            Try
+            Using slave As New PbxStubHost(47601, "", "slaveu", "slavep")
                 File.WriteAllText(pbx.DataDir & "records.txt", "4721;4721;" & Date.Now.ToString("dd.MM.yyyy") & " 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob" & vbLf)
-                Dim pcap = slaveDir & "cf/4721-0123456789abc-1.pcap"
+                Dim pcap = slave.DataDir & "cf/4721-0123456789abc-1.pcap"
                 File.Copy(Data & "call1_pcmu_tones.pcap", pcap)
                 Dim minute = Date.Now.Hour * 60 + Date.Now.Minute
                 Dim hhmm = Function(m As Integer) ((m Mod 1440) \ 60).ToString("00") & ((m Mod 1440) Mod 60).ToString("00")
@@ -75,10 +58,7 @@ Public Class ModesTests
                         Assert.Equal("4721" & vbTab & stored(0), File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
                     End Sub,
                     pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
-            Finally
-                slave.Kill()
-                slave.WaitForExit()
-            End Try
+            End Using
         End Using
     End Sub
 
@@ -140,9 +120,7 @@ Public Class ModesTests
                     End Using
                     Assert.True(PumpUntil(Function() online().Length = 0, 10), "player dropped")
                     Assert.False(pbx.Pending(), "PBX link tried")
-                    Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                    GetType(cyraRio.Form1).GetMethod("CloseAdapter", flags).Invoke(main, Nothing)
-                    Assert.True(DirectCast(GetType(cyraRio.Form1).GetField("mainthread", flags).GetValue(main), Thread).Join(5000), "listener ended")
+                    StopPlayerListener(main)
                 End Sub, "General", "WorkAsHttp", "ON", "General", "PlayerPort", "47610", "General", "OWNTCP", "127.0.0.1",
                 "Recorder", "StorePath", settings & "store/", "PBX", "PBXip", "127.0.0.1:47611", "Recorder", "IPAddr", "127.0.0.1:47611")
         Finally

@@ -9,13 +9,17 @@ Public Class PbxStubHost
     Public ReadOnly DataDir As String
     Private ReadOnly stub As Process
 
-    Public Sub New(port As Integer, users As String, ParamArray extraArgs As String())
+    Private ReadOnly cfUser, cfPassword As String
+
+    Public Sub New(port As Integer, users As String, Optional cfUser As String = "cfu", Optional cfPassword As String = "cfp")
         Me.Port = port
         DataDir = Path.Combine(Path.GetTempPath(), "pbxstub-" & Guid.NewGuid().ToString("N")) & "/"
         Directory.CreateDirectory(DataDir)
         File.WriteAllText(DataDir & "users.txt", users)
         File.WriteAllText(DataDir & "calls.txt", "")
-        Dim args = {port.ToString(), DataDir, "pbxu", "pbxp", "cfu", "cfp", "repu", "repp"}.Concat(extraArgs)
+        Me.cfUser = cfUser
+        Me.cfPassword = cfPassword
+        Dim args = {port.ToString(), DataDir, "pbxu", "pbxp", cfUser, cfPassword, "repu", "repp"}
         stub = Process.Start(New ProcessStartInfo("mono", "PbxStub.exe " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
         Do
@@ -33,7 +37,7 @@ Public Class PbxStubHost
         Dim host = "127.0.0.1:" & Port
         Return {"PBX", "PBXip", host, "PBX", "PBXuser", "pbxu", "PBX", "PBXpassw", "pbxp",
                 "Recorder", "CFPath", "/DRIVE/CF0/recordings/", "Recorder", "IPAddr", host,
-                "Recorder", "CFuser", "cfu", "Recorder", "CFpass", "cfp",
+                "Recorder", "CFuser", cfUser, "Recorder", "CFpass", cfPassword,
                 "Reporting", "RepIPadr", host, "Reporting", "RepPath", "/report",
                 "Reporting", "RepUser", "repu", "Reporting", "RepPW", "repp"}
     End Function

@@ -66,16 +66,6 @@ Public Class PlayerServerTests
         Return main
     End Function
 
-    ''' <summary>
-    ''' Stops the player port the way the program's own stop does (Anhalten -> CloseAdapter, here
-    ''' without its End) and waits for the listener thread to end, so no foreground thread is left.
-    ''' </summary>
-    Private Shared Sub StopListener(main As cyraRio.Form1)
-        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-        GetType(cyraRio.Form1).GetMethod("CloseAdapter", flags).Invoke(main, Nothing)
-        Dim listener = DirectCast(GetType(cyraRio.Form1).GetField("mainthread", flags).GetValue(main), Thread)
-        Assert.True(listener.Join(5000), "listener thread still running")
-    End Sub
 
     <Fact>
     Public Sub PlayerCommandsAreAnsweredAndStatusGoesToEveryPlayer()
@@ -121,7 +111,7 @@ Public Class PlayerServerTests
 
                            a.Client.Close() : b.Client.Close()
                        Finally
-                           StopListener(main)
+                           StopPlayerListener(main)
                        End Try
                    End Sub)
     End Sub
@@ -147,7 +137,7 @@ Public Class PlayerServerTests
 
                            a.Client.Close() : c.Client.Close()
                        Finally
-                           StopListener(main)
+                           StopPlayerListener(main)
                        End Try
                    End Sub)
     End Sub

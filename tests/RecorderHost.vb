@@ -84,4 +84,15 @@ Public Module RecorderHost
         Dim logFile = folder & "iREC_Error_Log.txt"
         Return If(File.Exists(logFile), File.ReadAllText(logFile), "")
     End Function
+
+    ''' <summary>
+    ''' Stops the player port the way the program's own stop does (Anhalten -> CloseAdapter, here
+    ''' without its End) and waits for the listener thread to end, so no foreground thread is left.
+    ''' </summary>
+    Public Sub StopPlayerListener(main As cyraRio.Form1)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(cyraRio.Form1).GetMethod("CloseAdapter", flags).Invoke(main, Nothing)
+        Dim listener = DirectCast(GetType(cyraRio.Form1).GetField("mainthread", flags).GetValue(main), Thread)
+        Assert.True(listener.Join(5000), "listener thread still running")
+    End Sub
 End Module

@@ -1,0 +1,176 @@
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' Recording pipeline (job 6): CF store listing, reporting record, download, conversion,
+''' encryption, storing, backup, path report, deletion. The SynchTimer is stopped and its routine
+''' NPcapCheck called directly, so each pass runs once, as a tick would run it.
+''' </summary>
+Public Class PipelineTests
+
+    Private Const Users As String = "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf
+    Private Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
+
+    Private Shared Sub Record(pbx As PbxStubHost, confid As String, peer As String)
+        File.AppendAllText(pbx.DataDir & "records.txt", confid & ";" & confid & ";" & Date.Now.ToString("dd.MM.yyyy") &
+                           " 10:15:50;o;PBX0;5;20;1201;alice;" & peer & ";Bob" & vbLf)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the recorder against the stand-in with the timer stopped, runs body, closes it. The UI
+    ''' thread is a background thread, so a body still hanging after the time limit fails the test
+    ''' without keeping the test process alive.
+    ''' </summary>
+    Private Shared Sub WithRecorder(pbx As PbxStubHost, playerPort As Integer, limit As Integer, body As Action(Of cyraRio.Form1, String), ParamArray extra As String())
+        Dim settings = NewSettingsFolder()
+        Directory.CreateDirectory(settings & "cdr")
+        Dim own = {"General", "PlayerPort", playerPort.ToString(), "General", "OWNTCP", "127.0.0.1",
+                   "Recorder", "StorePath", settings & "store/", "Recorder", "CDRStorepath", settings & "cdr/",
+                   "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}
+        WriteSettings(settings, If(pbx Is Nothing, {}, pbx.Settings()).Concat(own).Concat(extra).ToArray())
+        Dim failure As Exception = Nothing
+        Dim main As cyraRio.Form1 = Nothing
+        Dim ui As New Thread(Sub()
+                                 WindowsFormsSynchronizationContext.AutoInstall = False
+                                 Try
+                                     Dim marshal As New Control()
+                                     marshal.CreateControl()
+                                     Dim handle = marshal.Handle
+                                     SynchronizationContext.SetSynchronizationContext(New UiContext(marshal))
+                                     main = cyraRio.My.MyProject.Forms.Form1
+                                     main.Show()
+                                     main.SynchTimer.Enabled = False
+                                     Try
+                                         body(main, settings)
+                                     Finally
+                                         main.Dispose()
+                                         marshal.Dispose()
+                                     End Try
+                                 Catch ex As Exception
+                                     failure = ex
+                                 Finally
+                                     WindowsFormsSynchronizationContext.AutoInstall = True
+                                 End Try
+                             End Sub) With {.IsBackground = True}
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        If Not ui.Join(TimeSpan.FromSeconds(limit)) Then
+            ' The hung window's player listener must not keep the test process alive either.
+            For Each f In GetType(cyraRio.Form1).GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(Thread))
+                CType(f.GetValue(main), Thread).IsBackground = True
+            Next
+            Throw New TimeoutException("still running after " & limit & " s")
+        End If
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>
+    ''' What Application.Run gives the program's one UI thread: BackgroundWorker completions and
+    ''' the SOAP poll's events come back on it. Mono's WindowsFormsSynchronizationContext, which
+    ''' every new control installs unless AutoInstall is off, sends to the first UI thread of the
+    ''' process, gone after the first test.
+    ''' </summary>
+    Private NotInheritable Class UiContext
+        Inherits SynchronizationContext
+        Private ReadOnly target As Control
+        Public Sub New(target As Control)
+            Me.target = target
+        End Sub
+        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
+            Try
+                target.BeginInvoke(d, state)
+            Catch ex As InvalidOperationException
+                MyBase.Post(d, state) ' the test's window is gone
+            End Try
+        End Sub
+        Public Overrides Sub Send(d As SendOrPostCallback, state As Object)
+            target.Invoke(d, state)
+        End Sub
+        Public Overrides Function CreateCopy() As SynchronizationContext
+            Return Me
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub EndedAgentCallIsStoredBackedUpReportedAndDeleted()
+        Using pbx As New PbxStubHost(47410, Users)
+            Record(pbx, "4711", "0301234567")
+            File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
+            WithRecorder(pbx, 47411, 60,
+                Sub(main, settings)
+                    File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf)
+                    Assert.True(PumpUntil(Function() main.Agent(0, 4) = "4711" AndAlso main.Agent(0, 5) = "True", 10), "call polled")
+                    File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
+                    Assert.True(PumpUntil(Function() main.Agent(0, 5) = "False", 10), "call end polled")
+
+                    main.NPcapCheck()
+
+                    Dim month = settings & "store/" & Date.Now.ToString("yyyy_MM") & "/"
+                    Dim stored = Directory.GetFiles(month, "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+                    Assert.Single(stored)
+                    Dim name = stored(0)
+                    Assert.Matches("^" & Date.Now.ToString("yyyy_MM_dd") & "_\d{4}_1201\.i\.0301234567_5_4711-0123456789abc\.mp3$", name)
+                    Dim audio = File.ReadAllBytes(month & name)
+                    Assert.True(audio.Length > 4000 AndAlso audio(0) = &HFF AndAlso (audio(1) And &HE0) = &HE0, "MPEG audio")
+                    Dim xmlName = Path.ChangeExtension(name, "xml")
+                    Assert.Contains("<id>4711</id>", main.AESent(File.ReadAllText(month & xmlName).Trim()))
+                    Assert.Equal(audio, File.ReadAllBytes(settings & "cdr/" & name))
+                    Assert.True(File.Exists(settings & "cdr/" & xmlName))
+                    Assert.False(File.Exists(pbx.DataDir & "cf/4711-0123456789abc-1.pcap"), "deleted from the CF store")
+                    Assert.Equal("4711" & vbTab & name, File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
+                    Assert.Equal("0000001", main.TotRec.Text)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecordingWithoutRecordIsRetriedThenLoggedAndDeleted()
+        Using pbx As New PbxStubHost(47420, Users)
+            File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
+            WithRecorder(pbx, 47421, 90,
+                Sub(main, settings)
+                    Dim status = Function() main.ListView1.Items(0).SubItems(2).Text
+                    main.NPcapCheck()
+                    Assert.Equal("post", status())
+                    main.NPcapCheck()
+                    Assert.Equal("P1", status())
+                    Assert.True(File.Exists(pbx.DataDir & "cf/4712-0123456789abd-1.pcap"), "kept while retried")
+                    main.NPcapCheck()
+                    Assert.Equal("skip", status())
+                    Assert.Equal(File.ReadAllBytes(Data & "call2_pcma_speech.pcap"), File.ReadAllBytes(settings & "store/LOG/4712-0123456789abd-1.pcap"))
+                    Assert.False(File.Exists(pbx.DataDir & "cf/4712-0123456789abd-1.pcap"), "deleted from the CF store")
+                    Assert.Empty(Directory.GetDirectories(settings & "store/", "20*"))
+                End Sub, "Recorder", "OldCycle", "2", "Recorder", "DelFileNT", "OFF")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EncryptedRecordingDecryptsToTheUnencryptedResult()
+        WithRecorder(Nothing, 47431, 30,
+            Sub(main, settings)
+                Dim month = main.StoreRoot & Date.Now.ToString("yyyy_MM") & "/"
+                For Each name In {"plain", "coded"}
+                    File.Copy(Data & "call2_pcma_speech.pcap", main.StoreRoot & "REC/" & name & ".pcap")
+                    cyraRio.My.MyProject.Forms.Konfig.EnFile.Checked = (name = "coded")
+                    main.Konvert(main.StoreRoot & "REC\" & name & ".pcap")
+                Next
+                Dim plain = File.ReadAllBytes(month & "plain.wav")
+                Assert.Equal("RIFF", Text.Encoding.ASCII.GetString(plain, 0, 4))
+                Dim coded = File.ReadAllText(month & "coded.wav")
+                Assert.DoesNotContain("RIFF", coded)
+                Assert.Equal(plain, Text.Encoding.GetEncoding(1252).GetBytes(main.AESent(coded)))
+            End Sub, "General", "CTmp3", "OFF")
+    End Sub
+
+    <Fact>
+    Public Sub ReportingSyncReturnsWhenNoRequestIsPending()
+        Using pbx As New PbxStubHost(47440, Users)
+            WithRecorder(pbx, 47441, 20,
+                Sub(main, settings)
+                    main.RepRekur = False
+                    main.ReportingSync("2024_05_01_1015_1201.i.0301234567_5_4711-0123456789abc.mp3")
+                    Assert.Equal("4711" & vbTab & "2024_05_01_1015_1201.i.0301234567_5_4711-0123456789abc.mp3",
+                                 File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
+                End Sub)
+        End Using
+    End Sub
+End Class

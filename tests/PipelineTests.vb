@@ -15,87 +15,27 @@ Public Class PipelineTests
                            " 10:15:50;o;PBX0;5;20;1201;alice;" & peer & ";Bob" & vbLf)
     End Sub
 
-    ''' <summary>
-    ''' Starts the recorder against the stand-in with the timer stopped, runs body, closes it. The UI
-    ''' thread is a background thread, so a body still hanging after the time limit fails the test
-    ''' without keeping the test process alive.
-    ''' </summary>
-    Private Shared Sub WithRecorder(pbx As PbxStubHost, playerPort As Integer, limit As Integer, body As Action(Of cyraRio.Form1, String), ParamArray extra As String())
+    ''' <summary>Starts the recorder against the stand-in with the timer stopped and runs body.</summary>
+    Private Shared Sub WithRecorder(pbx As PbxStubHost, body As Action(Of cyraRio.Form1, String), ParamArray extra As String())
         Dim settings = NewSettingsFolder()
         Directory.CreateDirectory(settings & "cdr")
-        Dim own = {"General", "PlayerPort", playerPort.ToString(), "General", "OWNTCP", "127.0.0.1",
-                   "Recorder", "StorePath", settings & "store/", "Recorder", "CDRStorepath", settings & "cdr/",
+        Dim own = {"Recorder", "StorePath", settings & "store/", "Recorder", "CDRStorepath", settings & "cdr/",
                    "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}
         WriteSettings(settings, If(pbx Is Nothing, {}, pbx.Settings()).Concat(own).Concat(extra).ToArray())
-        Dim failure As Exception = Nothing
-        Dim main As cyraRio.Form1 = Nothing
-        Dim ui As New Thread(Sub()
-                                 WindowsFormsSynchronizationContext.AutoInstall = False
-                                 Try
-                                     Dim marshal As New Control()
-                                     marshal.CreateControl()
-                                     Dim handle = marshal.Handle
-                                     SynchronizationContext.SetSynchronizationContext(New UiContext(marshal))
-                                     main = cyraRio.My.MyProject.Forms.Form1
-                                     main.Show()
-                                     main.SynchTimer.Enabled = False
-                                     Try
-                                         body(main, settings)
-                                     Finally
-                                         main.Dispose()
-                                         marshal.Dispose()
-                                     End Try
-                                 Catch ex As Exception
-                                     failure = ex
-                                 Finally
-                                     WindowsFormsSynchronizationContext.AutoInstall = True
-                                 End Try
-                             End Sub) With {.IsBackground = True}
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
-        If Not ui.Join(TimeSpan.FromSeconds(limit)) Then
-            ' The hung window's player listener must not keep the test process alive either.
-            For Each f In GetType(cyraRio.Form1).GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(Thread))
-                CType(f.GetValue(main), Thread).IsBackground = True
-            Next
-            Throw New TimeoutException("still running after " & limit & " s")
-        End If
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       main.SynchTimer.Enabled = False
+                       body(main, settings)
+                   End Sub)
     End Sub
-
-    ''' <summary>
-    ''' What Application.Run gives the program's one UI thread: BackgroundWorker completions and
-    ''' the SOAP poll's events come back on it. Mono's WindowsFormsSynchronizationContext, which
-    ''' every new control installs unless AutoInstall is off, sends to the first UI thread of the
-    ''' process, gone after the first test.
-    ''' </summary>
-    Private NotInheritable Class UiContext
-        Inherits SynchronizationContext
-        Private ReadOnly target As Control
-        Public Sub New(target As Control)
-            Me.target = target
-        End Sub
-        Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
-            Try
-                target.BeginInvoke(d, state)
-            Catch ex As InvalidOperationException
-                MyBase.Post(d, state) ' the test's window is gone
-            End Try
-        End Sub
-        Public Overrides Sub Send(d As SendOrPostCallback, state As Object)
-            target.Invoke(d, state)
-        End Sub
-        Public Overrides Function CreateCopy() As SynchronizationContext
-            Return Me
-        End Function
-    End Class
 
     <Fact>
     Public Sub EndedAgentCallIsStoredBackedUpReportedAndDeleted()
         Using pbx As New PbxStubHost(47410, Users)
             Record(pbx, "4711", "0301234567")
             File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
-            WithRecorder(pbx, 47411, 60,
+            WithRecorder(pbx,
                 Sub(main, settings)
                     File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf)
                     Assert.True(PumpUntil(Function() main.Agent(0, 4) = "4711" AndAlso main.Agent(0, 5) = "True", 10), "call polled")
@@ -126,7 +66,7 @@ Public Class PipelineTests
     Public Sub RecordingWithoutRecordIsRetriedThenLoggedAndDeleted()
         Using pbx As New PbxStubHost(47420, Users)
             File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
-            WithRecorder(pbx, 47421, 90,
+            WithRecorder(pbx,
                 Sub(main, settings)
                     Dim status = Function() main.ListView1.Items(0).SubItems(2).Text
                     main.NPcapCheck()
@@ -145,7 +85,7 @@ Public Class PipelineTests
 
     <Fact>
     Public Sub EncryptedRecordingDecryptsToTheUnencryptedResult()
-        WithRecorder(Nothing, 47431, 30,
+        WithRecorder(Nothing,
             Sub(main, settings)
                 Dim month = main.StoreRoot & Date.Now.ToString("yyyy_MM") & "/"
                 For Each name In {"plain", "coded"}
@@ -164,7 +104,7 @@ Public Class PipelineTests
     <Fact>
     Public Sub ReportingSyncReturnsWhenNoRequestIsPending()
         Using pbx As New PbxStubHost(47440, Users)
-            WithRecorder(pbx, 47441, 20,
+            WithRecorder(pbx,
                 Sub(main, settings)
                     main.RepRekur = False
                     main.ReportingSync("2024_05_01_1015_1201.i.0301234567_5_4711-0123456789abc.mp3")

@@ -208,9 +208,10 @@ Partial Public Class Form1
 
             Konvert(mytmpDir)
 
-            ' The notification is sent only when the agent's column 4 still holds this index.
-            If Agent(MyAgpointer, 4) = MyIndex Then
-                Agent(MyAgpointer, 6) = "False"
+            ' The notification is sent only when the agent's column 4 still holds this index
+            ' (its conference, the part before the first hyphen, as SOAP_Aktion compares it).
+            If Agent(MyLc, 4) = Split(MyIndex, "-")(0) Then
+                Agent(MyLc, 6) = "False"
                 Dim myndex As Integer
                 myndex = InStr(mytmpDir, ".pcap")
                 If myndex > 0 Then

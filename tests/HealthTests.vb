@@ -20,9 +20,7 @@ Public Class HealthTests
             Next
         Next
         WriteSettings(settings, values.Concat(extra).ToArray())
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        main.SynchTimer.Interval = 300
                        main.ExtraDelay = -6
                        body(main)

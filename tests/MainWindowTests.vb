@@ -12,9 +12,7 @@ Public Class MainWindowTests
     Public Sub ExitSavesPositionAndCounterForNextStart()
         Dim settings = NewSettingsFolder()
         WriteSettings(settings, "Recorder", "StorePath", settings & "store/")
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        main.Location = New Point(123, 45)
                        main.TotRec.Text = "0000042"
                        Dim answer As New Windows.Forms.Timer With {.Interval = 100}
@@ -30,9 +28,7 @@ Public Class MainWindowTests
                        GetType(cyraRio.Form1).GetMethod("NrRecSchreiben", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing)
                    End Sub)
         Assert.Equal({"123", "45"}, File.ReadAllLines(settings & "RecorderPos.txt").Select(Function(l) l.Trim()))
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        Assert.Equal(New Point(123, 45), main.Location)
                        Assert.Equal("0000042", main.TotRec.Text)
                    End Sub)
@@ -46,9 +42,7 @@ Public Class MainWindowTests
     Public Sub Last20ShowsTheLastLinesMeldungWrote()
         Dim settings = NewSettingsFolder()
         WriteSettings(settings, "Recorder", "StorePath", settings & "store/")
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        Dim lines As String()
                        Do
                            main.Meldung("test line", True, False)

@@ -10,19 +10,11 @@ Public Class ModesTests
 
     Private Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
 
-    ''' <summary>Writes the settings (extraXml, e.g. a SLAVE element, before MAP), starts Form1, runs body, closes it.</summary>
+    ''' <summary>Writes the settings (extraXml, e.g. a SLAVE element, before MAP), starts Form1 and runs body.</summary>
     Private Shared Sub WithRecorder(settings As String, extraXml As String, body As Action(Of cyraRio.Form1), ParamArray values As String())
         WriteSettings(settings, values)
         File.WriteAllText(settings & "iRecorder_Setup.xml", File.ReadAllText(settings & "iRecorder_Setup.xml").Replace("<MAP", extraXml & "<MAP"))
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
-                       Try
-                           body(main)
-                       Finally
-                           main.Dispose()
-                       End Try
-                   End Sub)
+        OnStartedRecorder(body)
     End Sub
 
     ''' <summary>

@@ -9,11 +9,7 @@ Public Class PbxSessionTests
 
     Private Shared Sub StartRecorder(pbx As PbxStubHost, settings As String, soapUser As String, body As Action(Of cyraRio.Form1), ParamArray extra As String())
         WriteSettings(settings, pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", soapUser}).Concat(extra).ToArray())
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
-                       body(main)
-                   End Sub)
+        OnStartedRecorder(body)
     End Sub
 
     <Fact>

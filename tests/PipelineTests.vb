@@ -22,9 +22,7 @@ Public Class PipelineTests
         Dim own = {"Recorder", "StorePath", settings & "store/", "Recorder", "CDRStorepath", settings & "cdr/",
                    "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}
         WriteSettings(settings, If(pbx Is Nothing, {}, pbx.Settings()).Concat(own).Concat(extra).ToArray())
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        main.SynchTimer.Enabled = False
                        body(main, settings)
                    End Sub)

@@ -171,9 +171,7 @@ Public Class PlayerServerTests
                       "Recorder", "AgentGRP", "Agents")
         Dim app = AppServer()
         Dim link As LineClient = Nothing
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        Try
                            link = LinkFromRecorder(main, app)
                            link.Expect("R1")

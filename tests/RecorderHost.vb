@@ -44,6 +44,18 @@ Public Module RecorderHost
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
+    ''' <summary>
+    ''' Starts the main window as the program does (Show runs RecStart_Load with the settings
+    ''' folder's setup) and runs body with it on the UI thread.
+    ''' </summary>
+    Public Sub OnStartedRecorder(body As Action(Of cyraRio.Form1))
+        OnUiThread(Sub()
+                       Dim main = cyraRio.My.MyProject.Forms.Form1
+                       main.Show()
+                       body(main)
+                   End Sub)
+    End Sub
+
     ''' <summary>Keeps the message loop going until done or the time is up; returns done.</summary>
     Public Function PumpUntil(done As Func(Of Boolean), seconds As Double) As Boolean
         Dim until = Date.Now.AddSeconds(seconds)

@@ -5,9 +5,7 @@ Public Class StartTests
         Dim settings = NewSettingsFolder()
         Dim store = settings & "store/"
         WriteSettings(settings, "Recorder", "StorePath", store, "Recorder", "Rname", "TestRec")
-        OnUiThread(Sub()
-                       Dim main = cyraRio.My.MyProject.Forms.Form1
-                       main.Show()
+        OnStartedRecorder(Sub(main)
                        PumpUntil(Function() Directory.Exists(store & "LOG"), 20)
                        Assert.True(main.Visible)
                        Assert.True(main.ExitBut.Visible AndAlso main.GoKonfig.Visible AndAlso main.MainLog.Visible)

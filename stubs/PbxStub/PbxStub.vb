@@ -56,6 +56,7 @@
 '                markers (created at start when missing)
 
 Imports System.Collections.Concurrent
+Imports System.Security
 Imports System.Text.RegularExpressions
 
 Public Module Program
@@ -201,10 +202,20 @@ Public Module Program
         For Each raw In lines
             Dim line = raw.TrimEnd(ChrW(13))
             If line.Trim() = "" OrElse line.TrimStart().StartsWith("#") Then Continue For
-            Dim sep As Char = If(line.Contains(ControlChars.Tab), ControlChars.Tab, ";"c)
-            result.Add(line.Split(sep).Select(Function(x) x.Trim()).ToArray())
+            result.Add(SplitLine(line))
         Next
         Return result
+    End Function
+
+    ''' <summary>The fields of a data line, split at tabs when it has one, else at ";".</summary>
+    Public Function SplitLine(line As String) As String()
+        Dim sep As Char = If(line.Contains(ControlChars.Tab), ControlChars.Tab, ";"c)
+        Return line.Split(sep).Select(Function(x) x.Trim()).ToArray()
+    End Function
+
+    ''' <summary>Text escaped for XML and HTML; Nothing gives "".</summary>
+    Public Function Esc(s As String) As String
+        Return If(SecurityElement.Escape(If(s, "")), "")
     End Function
 
     Public Function Field(row As String(), i As Integer) As String

@@ -4,8 +4,6 @@
 ' parameters by name; types UserInfo, Group, CallInfo, No, Info, AnyInfo in namespace
 ' http://pelvovo.com/pbx.
 
-Imports System.Security
-
 Public Module Soap
 
     Private Const Ns As String = "http://pelvovo.com/pbx"
@@ -274,10 +272,6 @@ Public Module Soap
             sb.Append(Arr("groups", "Group", u.Groups.Select(Function(g) XStr("group", g) & XBool("active", True))))
         End If
         Return sb.ToString()
-    End Function
-
-    Private Function Esc(s As String) As String
-        Return If(SecurityElement.Escape(If(s, "")), "")
     End Function
 
     Private Function XStr(name As String, value As String) As String

@@ -1,7 +1,5 @@
 ' The CF/WebDAV recording store and the reporting server of the stand-in (see PbxStub.vb).
 
-Imports System.Security
-
 Public Module Store
 
     ' ------------------------------------------------------------ CF/WebDAV store
@@ -117,15 +115,8 @@ Public Module Store
         Dim f = Path.Combine(DataDir, name)
         If Not File.Exists(f) Then Return
         Dim keep = File.ReadAllLines(f, Encoding.UTF8).Where(
-            Function(line)
-                Dim sep As Char = If(line.Contains(ControlChars.Tab), ControlChars.Tab, ";"c)
-                Return line.TrimStart().StartsWith("#") OrElse line.Split(sep)(0).Trim() <> confid
-            End Function).ToArray()
+            Function(line) line.TrimStart().StartsWith("#") OrElse SplitLine(line)(0) <> confid).ToArray()
         File.WriteAllLines(f, keep, New UTF8Encoding(False))
     End Sub
-
-    Private Function Esc(s As String) As String
-        Return If(SecurityElement.Escape(If(s, "")), "")
-    End Function
 
 End Module

@@ -256,8 +256,8 @@ Partial Public Class Form1
             If Konfig.AppRadioString.Checked Then
                 If Konfig.AppLstring.Text = "" Then Exit Sub
                 ' In string mode, the configured text and the data are started together as one
-                ' URL; Mono's Process.Start does not open a URL, so there xdg-open does.
-                If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Konfig.AppLstring.Text + ExData & """") Else Process.Start(Konfig.AppLstring.Text + ExData)
+                ' command line.
+                OpenWithSystem(Konfig.AppLstring.Text + ExData)
             Else
                 If AppEnabled = False Then Exit Sub
                 ' App Server function

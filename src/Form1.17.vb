@@ -400,7 +400,15 @@ Partial Public Class Form1
     Private Sub MyHelp_Click(sender As Object, e As EventArgs) Handles MyHelp.Click
         On Error Resume Next
         Dim Target As String = "http://wiki.pelvovo.com/index.php?title=Reference10:Concept_Voice_Recorder"
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Target & """") Else Process.Start(Target)
+        OpenWithSystem(Target)
+    End Sub
+
+    ''' <summary>
+    ''' Opens an address or folder with the system's opener; Mono's Process.Start does not open
+    ''' one, so there xdg-open does.
+    ''' </summary>
+    Public Shared Sub OpenWithSystem(target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & target & """") Else Process.Start(target)
     End Sub
 
     Private Sub MOFF_Click(sender As Object, e As EventArgs) Handles MOFF.Click

@@ -293,7 +293,7 @@ Partial Public Class Konfig
         ' The selected tab's caption becomes the page anchor, so renaming a tab changes the
         ' section opened.
         Dim url As String = "http://wiki.vendor.example/index.php?title=Reference10:Voice_Recorder/Setup#" + Tabcntrl.SelectedTab.Text
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & url & """") Else Process.Start(url)
+        Form1.OpenWithSystem(url)
 
     End Sub
 
@@ -380,7 +380,7 @@ Partial Public Class Konfig
         Dim Path As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) + "\pelvovo\pelvovo Recorder"
         ' OwnDir switches from the per-user application data folder to the program's own folder.
         If OwnDir.Checked Then Path = Application.StartupPath
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & Replace(Path, "\", "/") & """") Else Shell("Explorer " + Path, AppWinStyle.NormalFocus)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Form1.OpenWithSystem(Replace(Path, "\", "/")) Else Shell("Explorer " + Path, AppWinStyle.NormalFocus)
     End Sub
 
     Private Sub Sadd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Sadd.Click

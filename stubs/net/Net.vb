@@ -1,15 +1,13 @@
 ' Stand-in for Windows' "net use" command (net.exe): not the real one. It maps no share; it
 ' only keeps the list of "mapped" drives in <temp folder>\netuse-standin-drives.txt (one line
-' a drive: "X:<tab>\\host\share<tab>user"), the same file the WScript.Network and
-' Scripting.FileSystemObject stand-ins (stubs/netcom) read and write.
+' a drive: "X:<tab>\\host\share<tab>user"), through stubs/netcom/MappedDrives.vb, which the
+' WScript.Network and Scripting.FileSystemObject stand-ins (stubs/netcom) use as well.
 ' Forms: use X: "\\host\share" [/user:name] [password]   connect
 '        use X: /delete                                   remove
 '        use X:                                           show one connection
 ' Exit code 0 on success, 2 on a system error (message on stderr, as Windows' net), 1 on
 ' bad syntax.
 Module Net
-    ReadOnly StateFile As String = Path.Combine(Path.GetTempPath(), "netuse-standin-drives.txt")
-
     Function Main(args As String()) As Integer
         If args.Length < 2 OrElse Not args(0).Equals("use", StringComparison.OrdinalIgnoreCase) Then
             Console.WriteLine("The syntax of this command is:" & vbCrLf & vbCrLf & "NET USE [devicename] [\\computername\sharename] [password] [/USER:username] [/DELETE]")
@@ -20,13 +18,13 @@ Module Net
             Return Fail(1200, "The specified device name is invalid.")
         End If
         Dim rest = args.Skip(2).ToList()
-        Dim lines = If(File.Exists(StateFile), File.ReadAllLines(StateFile).ToList(), New List(Of String))
-        Dim mapped = lines.FirstOrDefault(Function(l) l.StartsWith(drive & vbTab))
+        Dim lines = MappedDrives.Lines()
+        Dim mapped = MappedDrives.Find(drive, lines)
 
         If rest.Any(Function(a) a.StartsWith("/d", StringComparison.OrdinalIgnoreCase)) Then
             If mapped Is Nothing Then Return NotFound()
             lines.Remove(mapped)
-            File.WriteAllLines(StateFile, lines)
+            MappedDrives.Save(lines)
             Console.WriteLine(drive & " was deleted successfully.")
             Return 0
         End If
@@ -49,7 +47,7 @@ Module Net
         If mapped IsNot Nothing Then Return Fail(85, "The local device name is already in use.")
         Dim user = rest.Where(Function(a) a.StartsWith("/user:", StringComparison.OrdinalIgnoreCase)).Select(Function(a) a.Substring(6)).FirstOrDefault()
         lines.Add(drive & vbTab & share & vbTab & user)
-        File.WriteAllLines(StateFile, lines)
+        MappedDrives.Save(lines)
         Console.WriteLine("The command completed successfully.")
         Return 0
     End Function

@@ -1,8 +1,14 @@
 Public Class NetworkDriveTests
 
+    ''' <summary>
+    ''' Map Drive tab opened from the started main window, as a user does (the program's start reads
+    ''' its own settings folder; an earlier test's settings would refill the tab's fields).
+    ''' </summary>
     <Fact>
     Public Sub MapDriveTabConnectsAndRemoves()
-        OnUiThread(Sub()
+        Dim settings = NewSettingsFolder()
+        WriteSettings(settings, "Recorder", "StorePath", settings & "store/")
+        OnStartedRecorder(Sub(main)
                        Dim setup = cyraRio.My.MyProject.Forms.Konfig
                        setup.Show()
                        Dim mapTab = CType(setup.NWDConnect.Parent, TabPage)
@@ -17,6 +23,7 @@ Public Class NetworkDriveTests
                        Assert.Equal("Status: Not connected", setup.NWDstatus.Text)
                        setup.NWDremove.PerformClick()
                        Assert.Equal("Status: Not connected", setup.NWDstatus.Text)
+                       Assert.Contains("Mapping o.k.", ErrorLog(settings))
                    End Sub)
     End Sub
 End Class

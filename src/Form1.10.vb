@@ -26,8 +26,8 @@ Partial Public Class Form1
             Dim httpResult = String.Empty
             httpResult = ThisWebAuth.GrabResponse(SetupBasePath, SetupCFpath, False, False, SetupCFuser, SetupCFpass, False, "")
             Dim slen = Len(httpResult)
+            ListView1.Items.Clear()
             If (Len(httpResult) > 0) Then
-                ListView1.Items.Clear()
                 Call WebStrgDecode(httpResult, SetupBasePath, SetupCFpath + SetupBasePath)
             End If
 

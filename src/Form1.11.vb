@@ -335,6 +335,7 @@ Partial Public Class Form1
             fyear = New System.IO.FileInfo(Myfile)
             ' The marker is written only once; an existing file is left as it is.
             If fyear.Exists = False Then
+                My.Computer.FileSystem.CreateDirectory(StoreRoot & "FAV\")
                 FileClose(99)
                 FileOpen(99, Myfile, OpenMode.Append, OpenAccess.ReadWrite)
                 PrintLine(99, Fname)

@@ -40,6 +40,7 @@ Partial Public Class Form1
 
 
 
+                    Dim client As TcpClient = Nothing
                     Try
                         client = server.AcceptTcpClient                 'if a client has connected create a client object
                         Dim newConnection As New Connection 'create a instance of the connection type, this stores the streams and the client nickname
@@ -58,9 +59,6 @@ Partial Public Class Form1
                         SendToAllClients(RecorderStatus)               ' Send Recoder Status
                     Catch
                         client.Close()
-                        stream.Close()
-                        streamr.Close()
-                        streamw.Close()
                     End Try
 
                 End While

@@ -636,7 +636,7 @@ Partial Class Form1
         '
         'ListView1
         '
-        Me.ListView1.BackColor = System.Drawing.Color.White
+        Me.ListView1.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
         Me.ListView1.BackgroundImage = CType(resources.GetObject("ListView1.BackgroundImage"), System.Drawing.Image)
         Me.ListView1.BackgroundImageTiled = True
         Me.ListView1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle

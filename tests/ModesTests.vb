@@ -55,6 +55,33 @@ Public Class ModesTests
     End Sub
 
     ''' <summary>
+    ''' Two slaves due in one pass, the second one unreachable: the first one's recording is stored,
+    ''' counted and reported once, and the unreachable slave handles none of the rows listed before.
+    ''' </summary>
+    <Fact>
+    Public Sub UnreachableSlaveAfterAReachableOneHandlesNothing()
+        Using pbx As New PbxStubHost(47620, "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf)
+            Using slave As New PbxStubHost(47621, "", "slaveu", "slavep")
+                File.WriteAllText(pbx.DataDir & "records.txt", "4721;4721;" & Date.Now.ToString("dd.MM.yyyy") & " 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob" & vbLf)
+                File.Copy(Data & "call1_pcmu_tones.pcap", slave.DataDir & "cf/4721-0123456789abc-1.pcap")
+                Dim row = Function(nr As Integer, port As Integer) "<SLAVE SlaveNr=""" & nr & """ Sname=""S" & nr & """ Sipadd=""127.0.0.1:" & port & """ Suser=""slaveu"" SPW=""slavep"" " &
+                                                                 "SPath=""/DRIVE/CF0/recordings/"" Shttps=""OFF"" Sinterval=""1"" Sfrom=""0000"" Sto=""0000"" Last=""" & Date.Now.AddHours(-1).ToString() & """/>"
+                Dim settings = NewSettingsFolder()
+                WithRecorder(settings, row(1, 47621) & row(2, 47629),
+                    Sub(main)
+                        main.SynchTimer.Enabled = False
+                        main.NPcapCheck()
+                        Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+                        Assert.Single(stored)
+                        Assert.Equal("0000001", main.TotRec.Text)
+                        Assert.Equal("4721" & vbTab & stored(0), File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
+                    End Sub,
+                    pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Converter mode: a pcap in a month folder of the store becomes the configured mp3 in place
     ''' on the main loop's tick and the pcap goes; a pcap in another folder is left alone.
     ''' </summary>

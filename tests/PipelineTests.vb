@@ -60,6 +60,46 @@ Public Class PipelineTests
         End Using
     End Sub
 
+    ''' <summary>Mark_Records: a TCA- marker of the agent's number in TCR/TMP/ leaves FAV/ with the stored name.</summary>
+    <Fact>
+    Public Sub MarkedRecordingLeavesItsFavFile()
+        Using pbx As New PbxStubHost(47450, Users)
+            Record(pbx, "4711", "0301234567")
+            File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
+            File.WriteAllText(pbx.DataDir & "cf/TCR/TMP/TCA-1201_1.txt", "")
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3")
+                    Assert.Single(stored)
+                    Assert.True(File.Exists(settings & "store/FAV/" & Path.GetFileName(stored(0))), "marked in FAV")
+                End Sub, "Recorder", "Mark_Records", "ON")
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' TCRec: of alice's and bob's ended calls, with a marker for alice (1201) in TCR/TMP/, only
+    ''' alice's recording is stored, on the pass after the one that first saw the marker.
+    ''' </summary>
+    <Fact>
+    Public Sub TwoCallRecordingStoresOnlyTheMarkedCall()
+        Using pbx As New PbxStubHost(47460, Users & "bob;1;202;ep;;Agents" & vbLf)
+            Record(pbx, "4711", "0301234567")
+            File.AppendAllText(pbx.DataDir & "records.txt", "4712;4712;" & Date.Now.ToString("dd.MM.yyyy") & " 10:20:10;i;PBX0;3;12;1202;bob;0409876543;Eve" & vbLf)
+            File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
+            File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
+            File.WriteAllText(pbx.DataDir & "cf/TCR/TMP/TCA-1201_1.txt", "")
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    main.NPcapCheck()
+                    Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3")
+                    Assert.Single(stored)
+                    Assert.Contains("_1201.", stored(0))
+                End Sub, "Recorder", "TCRec", "ON", "Recorder", "TCRTimeOut", "30")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub RecordingWithoutRecordIsRetriedThenLoggedAndDeleted()
         Using pbx As New PbxStubHost(47420, Users)

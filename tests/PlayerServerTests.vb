@@ -56,10 +56,10 @@ Public Class PlayerServerTests
         End Function
     End Class
 
-    Private Shared Function StartRecorder(port As Integer, store As String) As cyraRio.Form1
+    Private Shared Function StartRecorder(port As Integer, store As String, ParamArray extra As String()) As cyraRio.Form1
         Dim settings = NewSettingsFolder()
-        WriteSettings(settings, "General", "PlayerPort", port.ToString, "General", "OWNTCP", "127.0.0.1",
-                      "General", "HTTPSpw", "secret", "Recorder", "StorePath", store, "Recorder", "Rname", "R1")
+        WriteSettings(settings, {"General", "PlayerPort", port.ToString, "General", "OWNTCP", "127.0.0.1",
+                      "General", "HTTPSpw", "secret", "Recorder", "StorePath", store, "Recorder", "Rname", "R1"}.Concat(extra).ToArray())
         Dim main = cyraRio.My.MyProject.Forms.Form1
         main.Show()
         Assert.True(PumpUntil(Function() main.reclin.BackColor = System.Drawing.Color.GreenYellow, 20), "player listener not started")
@@ -162,6 +162,44 @@ Public Class PlayerServerTests
         app.Start()
         Return app
     End Function
+
+    ''' <summary>
+    ''' With the application linked, the last player to connect leaves: the application's next
+    ''' lines still reach the remaining player, and a player connecting afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub ApplicationLinesStillReachPlayersAfterOneLeaves()
+        Dim store = Path.Combine(Path.GetTempPath(), "player-store-" & Guid.NewGuid().ToString("N")) & "/"
+        Dim app = AppServer()
+        OnUiThread(Sub()
+                       Dim main = StartRecorder(47203, store, "Recorder", "AppRadioTCP", "ON", "Recorder", "AppIPadr", "127.0.0.1", "Recorder", "AppPort", "47210")
+                       Dim link As LineClient = Nothing
+                       Try
+                           link = LinkFromRecorder(main, app)
+                           link.Expect("R1")
+                           Dim a = LineClient.Player(47203, "PlayerA")
+                           a.Expect("iREC:00")
+                           Dim b = LineClient.Player(47203, "PlayerB")
+                           b.Expect("iREC:00")
+                           b.Client.Close()
+                           Assert.True(PumpUntil(Function() main.JobBuffer.Items.Contains("CLRPlayerB"), 10), "leaving player not removed")
+                           Dim c As LineClient = Nothing
+                           For Each line In {"iREC:99first", "iREC:99second", "iREC:99third"}
+                               If line.EndsWith("third") Then c = LineClient.Player(47203, "PlayerC") : c.Expect("iREC:00")
+                               link.Send(line)
+                               Assert.True(PumpUntil(Function() main.SendToPL.Contains(line), 10), "not handed to the players: " & line)
+                               a.Send("iPLAY00KA") : a.Expect(line)
+                           Next
+                           c.Expect("iREC:99third")
+                           a.Client.Close() : c.Client.Close()
+                       Finally
+                           If link IsNot Nothing Then link.Client.Close()
+                           app.Stop()
+                           StopPlayerListener(main)
+                           PumpUntil(Function() (main.tx.ThreadState And Threading.ThreadState.Stopped) <> 0, 10)
+                       End Try
+                   End Sub)
+    End Sub
 
     <Fact>
     Public Sub ApplicationLinkSendsNameKeepAliveMessagesAndComesBack()

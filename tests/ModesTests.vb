@@ -9,6 +9,7 @@ Imports System.Net.Sockets
 Public Class ModesTests
 
     Private Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
+    Private Const MasterUsers As String = "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf
 
     ''' <summary>Writes the settings (extraXml, e.g. a SLAVE element, before MAP), starts Form1 and runs body.</summary>
     Private Shared Sub WithRecorder(settings As String, extraXml As String, body As Action(Of cyraRio.Form1), ParamArray values As String())
@@ -18,22 +19,44 @@ Public Class ModesTests
     End Sub
 
     ''' <summary>
+    ''' Alice's call 4721: its record on the master's reporting and its recording in the slave's CF
+    ''' store; returns the recording's path.
+    ''' </summary>
+    Private Shared Function SlaveRecording(pbx As PbxStubHost, slave As PbxStubHost) As String
+        File.WriteAllText(pbx.DataDir & "records.txt", "4721;4721;" & Date.Now.ToString("dd.MM.yyyy") & " 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob" & vbLf)
+        Dim pcap = slave.DataDir & "cf/4721-0123456789abc-1.pcap"
+        File.Copy(Data & "call1_pcmu_tones.pcap", pcap)
+        Return pcap
+    End Function
+
+    ''' <summary>
+    ''' A SLAVE element for a stand-in on port (slaveu/slavep), fetched every minute, last an hour
+    ''' ago, in the window from/until ("HHMM").
+    ''' </summary>
+    Private Shared Function SlaveRow(nr As Integer, port As Integer, from As String, until As String) As String
+        Return "<SLAVE SlaveNr=""" & nr & """ Sname=""S" & nr & """ Sipadd=""127.0.0.1:" & port & """ Suser=""slaveu"" SPW=""slavep"" SPath=""/DRIVE/CF0/recordings/"" " &
+               "Shttps=""OFF"" Sinterval=""1"" Sfrom=""" & from & """ Sto=""" & until & """ Last=""" & Date.Now.AddHours(-1).ToString() & """/>"
+    End Function
+
+    ''' <summary>The master's settings: the stand-in pbx, the store in settings, agents of group Agents.</summary>
+    Private Shared Function MasterSettings(pbx As PbxStubHost, settings As String) As String()
+        Return pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray()
+    End Function
+
+    ''' <summary>
     ''' A slave row whose from/to window is closed now and whose last fetch is long past: a pass
     ''' leaves its recording alone; ReadSlave with the slave chosen fetches it at the next pass
     ''' and stores it like the master's (record from the master's reporting, store, report, delete).
     ''' </summary>
     <Fact>
     Public Sub SlaveIsFetchedOnReadSlaveOutsideItsWindow()
-        Using pbx As New PbxStubHost(47600, "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf)
+        Using pbx As New PbxStubHost(47600, MasterUsers)
             Using slave As New PbxStubHost(47601, "", "slaveu", "slavep")
-                File.WriteAllText(pbx.DataDir & "records.txt", "4721;4721;" & Date.Now.ToString("dd.MM.yyyy") & " 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob" & vbLf)
-                Dim pcap = slave.DataDir & "cf/4721-0123456789abc-1.pcap"
-                File.Copy(Data & "call1_pcmu_tones.pcap", pcap)
+                Dim pcap = SlaveRecording(pbx, slave)
                 Dim minute = Date.Now.Hour * 60 + Date.Now.Minute
                 Dim hhmm = Function(m As Integer) ((m Mod 1440) \ 60).ToString("00") & ((m Mod 1440) Mod 60).ToString("00")
                 Dim settings = NewSettingsFolder()
-                WithRecorder(settings, "<SLAVE SlaveNr=""1"" Sname=""S1"" Sipadd=""127.0.0.1:47601"" Suser=""slaveu"" SPW=""slavep"" SPath=""/DRIVE/CF0/recordings/"" " &
-                                       "Shttps=""OFF"" Sinterval=""1"" Sfrom=""" & hhmm(minute + 120) & """ Sto=""" & hhmm(minute + 180) & """ Last=""" & Date.Now.AddHours(-1).ToString() & """/>",
+                WithRecorder(settings, SlaveRow(1, 47601, hhmm(minute + 120), hhmm(minute + 180)),
                     Sub(main)
                         main.SynchTimer.Enabled = False
                         main.NPcapCheck()
@@ -44,12 +67,11 @@ Public Class ModesTests
                         main.NPcapCheck()
                         Assert.False(File.Exists(pcap), "deleted at the slave")
                         Assert.Equal("Read", main.ReadSlave.Text)
-                        Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+                        Dim stored = StoredThisMonth(settings & "store/")
                         Assert.Single(stored)
                         Assert.EndsWith("_1201.i.0301234567_5_4721-0123456789abc.mp3", stored(0))
                         Assert.Equal("4721" & vbTab & stored(0), File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
-                    End Sub,
-                    pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
+                    End Sub, MasterSettings(pbx, settings))
             End Using
         End Using
     End Sub
@@ -60,23 +82,19 @@ Public Class ModesTests
     ''' </summary>
     <Fact>
     Public Sub UnreachableSlaveAfterAReachableOneHandlesNothing()
-        Using pbx As New PbxStubHost(47620, "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf)
+        Using pbx As New PbxStubHost(47620, MasterUsers)
             Using slave As New PbxStubHost(47621, "", "slaveu", "slavep")
-                File.WriteAllText(pbx.DataDir & "records.txt", "4721;4721;" & Date.Now.ToString("dd.MM.yyyy") & " 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob" & vbLf)
-                File.Copy(Data & "call1_pcmu_tones.pcap", slave.DataDir & "cf/4721-0123456789abc-1.pcap")
-                Dim row = Function(nr As Integer, port As Integer) "<SLAVE SlaveNr=""" & nr & """ Sname=""S" & nr & """ Sipadd=""127.0.0.1:" & port & """ Suser=""slaveu"" SPW=""slavep"" " &
-                                                                 "SPath=""/DRIVE/CF0/recordings/"" Shttps=""OFF"" Sinterval=""1"" Sfrom=""0000"" Sto=""0000"" Last=""" & Date.Now.AddHours(-1).ToString() & """/>"
+                SlaveRecording(pbx, slave)
                 Dim settings = NewSettingsFolder()
-                WithRecorder(settings, row(1, 47621) & row(2, 47629),
+                WithRecorder(settings, SlaveRow(1, 47621, "0000", "0000") & SlaveRow(2, 47629, "0000", "0000"),
                     Sub(main)
                         main.SynchTimer.Enabled = False
                         main.NPcapCheck()
-                        Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+                        Dim stored = StoredThisMonth(settings & "store/")
                         Assert.Single(stored)
                         Assert.Equal("0000001", main.TotRec.Text)
                         Assert.Equal("4721" & vbTab & stored(0), File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
-                    End Sub,
-                    pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
+                    End Sub, MasterSettings(pbx, settings))
             End Using
         End Using
     End Sub

@@ -10,9 +10,9 @@ Public Class PipelineTests
     Private Const Users As String = "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf
     Private Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
 
-    Private Shared Sub Record(pbx As PbxStubHost, confid As String, peer As String)
+    Private Shared Sub Record(pbx As PbxStubHost, confid As String, peer As String, Optional agentNumber As String = "1201", Optional agent As String = "alice")
         File.AppendAllText(pbx.DataDir & "records.txt", confid & ";" & confid & ";" & Date.Now.ToString("dd.MM.yyyy") &
-                           " 10:15:50;o;PBX0;5;20;1201;alice;" & peer & ";Bob" & vbLf)
+                           " 10:15:50;o;PBX0;5;20;" & agentNumber & ";" & agent & ";" & peer & ";Bob" & vbLf)
     End Sub
 
     ''' <summary>Starts the recorder against the stand-in with the timer stopped and runs body.</summary>
@@ -43,7 +43,7 @@ Public Class PipelineTests
                     main.NPcapCheck()
 
                     Dim month = settings & "store/" & Date.Now.ToString("yyyy_MM") & "/"
-                    Dim stored = Directory.GetFiles(month, "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+                    Dim stored = StoredThisMonth(settings & "store/")
                     Assert.Single(stored)
                     Dim name = stored(0)
                     Assert.Matches("^" & Date.Now.ToString("yyyy_MM_dd") & "_\d{4}_1201\.i\.0301234567_5_4711-0123456789abc\.mp3$", name)
@@ -70,9 +70,9 @@ Public Class PipelineTests
             WithRecorder(pbx,
                 Sub(main, settings)
                     main.NPcapCheck()
-                    Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3")
+                    Dim stored = StoredThisMonth(settings & "store/")
                     Assert.Single(stored)
-                    Assert.True(File.Exists(settings & "store/FAV/" & Path.GetFileName(stored(0))), "marked in FAV")
+                    Assert.True(File.Exists(settings & "store/FAV/" & stored(0)), "marked in FAV")
                 End Sub, "Recorder", "Mark_Records", "ON")
         End Using
     End Sub
@@ -85,7 +85,7 @@ Public Class PipelineTests
     Public Sub TwoCallRecordingStoresOnlyTheMarkedCall()
         Using pbx As New PbxStubHost(47460, Users & "bob;1;202;ep;;Agents" & vbLf)
             Record(pbx, "4711", "0301234567")
-            File.AppendAllText(pbx.DataDir & "records.txt", "4712;4712;" & Date.Now.ToString("dd.MM.yyyy") & " 10:20:10;i;PBX0;3;12;1202;bob;0409876543;Eve" & vbLf)
+            Record(pbx, "4712", "0409876543", "1202", "bob")
             File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
             File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
             File.WriteAllText(pbx.DataDir & "cf/TCR/TMP/TCA-1201_1.txt", "")
@@ -93,7 +93,7 @@ Public Class PipelineTests
                 Sub(main, settings)
                     main.NPcapCheck()
                     main.NPcapCheck()
-                    Dim stored = Directory.GetFiles(settings & "store/" & Date.Now.ToString("yyyy_MM"), "*.mp3")
+                    Dim stored = StoredThisMonth(settings & "store/")
                     Assert.Single(stored)
                     Assert.Contains("_1201.", stored(0))
                 End Sub, "Recorder", "TCRec", "ON", "Recorder", "TCRTimeOut", "30")

@@ -156,6 +156,17 @@ Public Class PlayerServerTests
         Return New LineClient(accepted.Result)
     End Function
 
+    ''' <summary>
+    ''' The application server goes away: each link reader thread ends (they are foreground
+    ''' threads).
+    ''' </summary>
+    Private Shared Sub EndLink(main As cyraRio.Form1, link As LineClient, app As TcpListener)
+        If link IsNot Nothing Then link.Client.Close()
+        app.Stop()
+        Dim ended = Function(t As Thread) (t.ThreadState And (Threading.ThreadState.Stopped Or Threading.ThreadState.Unstarted)) <> 0
+        Assert.True(PumpUntil(Function() ended(main.tx) AndAlso ended(main.tx2), 10), "link reader threads still running")
+    End Sub
+
     Private Shared Function AppServer() As TcpListener
         Dim app As New TcpListener(IPAddress.Loopback, 47210)
         app.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
@@ -193,10 +204,8 @@ Public Class PlayerServerTests
                            c.Expect("iREC:99third")
                            a.Client.Close() : c.Client.Close()
                        Finally
-                           If link IsNot Nothing Then link.Client.Close()
-                           app.Stop()
+                           EndLink(main, link, app)
                            StopPlayerListener(main)
-                           PumpUntil(Function() (main.tx.ThreadState And Threading.ThreadState.Stopped) <> 0, 10)
                        End Try
                    End Sub)
     End Sub
@@ -231,11 +240,7 @@ Public Class PlayerServerTests
                            link = LinkFromRecorder(main, app)
                            link.Expect("R1")
                        Finally
-                           ' server gone: each link reader thread ends (they are foreground threads)
-                           If link IsNot Nothing Then link.Client.Close()
-                           app.Stop()
-                           Dim ended = Function(t As Thread) (t.ThreadState And (Threading.ThreadState.Stopped Or Threading.ThreadState.Unstarted)) <> 0
-                           Assert.True(PumpUntil(Function() ended(main.tx) AndAlso ended(main.tx2), 10), "link reader threads still running")
+                           EndLink(main, link, app)
                        End Try
                    End Sub)
     End Sub

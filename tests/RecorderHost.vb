@@ -92,6 +92,11 @@ Public Module RecorderHost
             String.Concat(elements.Select(Function(e) "<" & e.Key & e.Value & "/>")) & "</Setup>")
     End Sub
 
+    ''' <summary>The names of the .mp3 files in this month's folder of store (which ends in a separator).</summary>
+    Public Function StoredThisMonth(store As String) As String()
+        Return Directory.GetFiles(store & Date.Now.ToString("yyyy_MM"), "*.mp3").Select(Function(f) Path.GetFileName(f)).ToArray()
+    End Function
+
     Public Function ErrorLog(folder As String) As String
         Dim logFile = folder & "iREC_Error_Log.txt"
         Return If(File.Exists(logFile), File.ReadAllText(logFile), "")

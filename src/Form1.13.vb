@@ -136,20 +136,21 @@ Partial Public Class Form1
                                     TCF(LLc, 2) = ""
                                     TCF(LLc, 1) = ""
                                     TCF(LLc, 0) = ""
-                                End If
-                                For mma As Integer = 1 To Val(TCA(0, 0))
-                                    ' A marker matches an agent entry by exact id in column 0 or
-                                    ' 1, or by column 1 containing the id, and only the entry of
-                                    ' the recording being handled (column 3).
-                                    If (TCA(mma, 0) = TCF(LLc, 0) Or TCA(mma, 1) = TCF(LLc, 0) Or InStr(TCA(mma, 1), TCF(LLc, 0)) > 0) And TCA(mma, 3) = CDRrec Then
+                                Else
+                                    For mma As Integer = 1 To Val(TCA(0, 0))
+                                        ' A marker matches an agent entry by exact id in column 0 or
+                                        ' 1, or by column 1 containing the id, and only the entry of
+                                        ' the recording being handled (column 3).
+                                        If (TCA(mma, 0) = TCF(LLc, 0) Or TCA(mma, 1) = TCF(LLc, 0) Or InStr(TCA(mma, 1), TCF(LLc, 0)) > 0) And TCA(mma, 3) = CDRrec Then
 
-                                        Result = dirmodul.GrabResponse(myCFpath + "TCR/TMP/" + Dateiname, NetzwerkPfad, True, False, REPuser, REPpass, False, "")
-                                        TCF(LLc, 2) = ""
-                                        TCF(LLc, 1) = ""
-                                        TCF(LLc, 0) = ""
-                                        Return True
-                                    End If
-                                Next
+                                            Result = dirmodul.GrabResponse(myCFpath + "TCR/TMP/" + Dateiname, NetzwerkPfad, True, False, REPuser, REPpass, False, "")
+                                            TCF(LLc, 2) = ""
+                                            TCF(LLc, 1) = ""
+                                            TCF(LLc, 0) = ""
+                                            Return True
+                                        End If
+                                    Next
+                                End If
                             End If
                         End If
 

@@ -73,9 +73,11 @@ Partial Public Class Form1
 
             For Each conn As Connection In List.ToArray()
                 Try
-                    conn.streamw.WriteLine(s)
+                    SyncLock conn.streamw
+                        conn.streamw.WriteLine(s)
 
-                    conn.streamw.Flush()
+                        conn.streamw.Flush()
+                    End SyncLock
 
 
                 Catch ex As Exception

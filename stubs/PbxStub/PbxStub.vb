@@ -44,9 +44,10 @@
 '   records.txt  confid;id;time;dir;pbx;alert;duration;ep1_number;ep1_name;ep2_number;ep2_name[;...]
 '                one call record of the reporting server per line (several lines with one confid
 '                give several <record>s): id the record id (empty: confid), time
-'                "DD.MM.YYYY hh:mm:ss", dir i|o, pbx a name, alert and duration in seconds, then
-'                one flow event of four fields (ep1 number, ep1 name, ep2 number, ep2 name; empty
-'                fields left out), optionally more groups of four for further events.
+'                "DD.MM.YYYY hh:mm:ss" (answered as <time utc="time">time</time>), dir i|o,
+'                pbx a name, alert and duration in seconds, then one flow event of four fields
+'                (ep1 number, ep1 name, ep2 number, ep2 name; empty fields left out), optionally
+'                more groups of four for further events.
 '                Example:  4711;4711;01.05.2024 10:15:50;o;PBX0;5;20;1201;alice;0301234567;Bob
 '   paths.txt    confid<TAB>path   written by the stub: the stored path the recorder reported
 '                with &path=<file> (one line per confid, replaced on update)

@@ -89,7 +89,7 @@ Public Module Store
             For Each r In ReadTable("records.txt")
                 If Field(r, 0) <> confid Then Continue For
                 sb.Append(vbLf & "<record><id>" & Esc(If(Field(r, 1) = "", confid, Field(r, 1))) & "</id>")
-                sb.Append("<time>" & Esc(Field(r, 2)) & "</time>")
+                sb.Append("<time utc=""" & Esc(Field(r, 2)) & """>" & Esc(Field(r, 2)) & "</time>")
                 sb.Append("<dir>" & Esc(Field(r, 3)) & "</dir>")
                 sb.Append("<pbx>" & Esc(Field(r, 4)) & "</pbx>")
                 sb.Append("<alert-duration seconds=""" & Esc(Field(r, 5)) & """/>")

@@ -10,9 +10,9 @@ Public Class PipelineTests
     Private Const Users As String = "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf
     Private Shared ReadOnly Data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
 
-    Private Shared Sub Record(pbx As PbxStubHost, confid As String, peer As String, Optional agentNumber As String = "1201", Optional agent As String = "alice")
+    Private Shared Sub Record(pbx As PbxStubHost, confid As String, peer As String, Optional agentNumber As String = "1201", Optional agent As String = "alice", Optional time As String = "10:15:50")
         File.AppendAllText(pbx.DataDir & "records.txt", confid & ";" & confid & ";" & Date.Now.ToString("dd.MM.yyyy") &
-                           " 10:15:50;o;PBX0;5;20;" & agentNumber & ";" & agent & ";" & peer & ";Bob" & vbLf)
+                           " " & time & ";o;PBX0;5;20;" & agentNumber & ";" & agent & ";" & peer & ";Bob" & vbLf)
     End Sub
 
     ''' <summary>Starts the recorder against the stand-in with the timer stopped and runs body.</summary>
@@ -97,6 +97,57 @@ Public Class PipelineTests
                     Assert.Single(stored)
                     Assert.Contains("_1201.", stored(0))
                 End Sub, "Recorder", "TCRec", "ON", "Recorder", "TCRTimeOut", "30")
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' TCRec: dave's (1203) marker, first seen while bob's unmarked call is handled, runs out of time;
+    ''' the pass that deletes it stores neither bob's nor alice's unmarked call.
+    ''' </summary>
+    <Fact>
+    Public Sub ExpiredMarkerOfAnAgentWithoutRecordingMarksNoCall()
+        Using pbx As New PbxStubHost(47470, Users & "bob;1;202;ep;;Agents" & vbLf)
+            Record(pbx, "4712", "0409876543", "1202", "bob")
+            File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
+            File.WriteAllText(pbx.DataDir & "cf/TCR/TMP/TCA-1203_0900.txt", "")
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    Assert.Equal("1203", main.TCF(1, 0))
+                    ' The marker was first seen 31 minutes ago, past TCRTimeOut.
+                    main.TCF(1, 2) = ((Date.Now.Minute + 29) Mod 60).ToString
+                    Record(pbx, "4711", "0301234567")
+                    File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
+                    main.NPcapCheck()
+                    Assert.False(File.Exists(pbx.DataDir & "cf/TCR/TMP/TCA-1203_0900.txt"), "expired marker deleted")
+                    Assert.Empty(Directory.GetDirectories(settings & "store/", "20*"))
+                    Assert.True(File.Exists(pbx.DataDir & "cf/4711-0123456789abc-1.pcap"), "alice's call kept in the CF store")
+                End Sub, "Recorder", "TCRec", "ON", "Recorder", "TCRTimeOut", "30")
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The reporting record's utc time is checked against the file's time: a record three hours
+    ''' older than its file is logged as a possible manipulation, one with the file's time is not.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordFarOlderThanItsFileIsLoggedAsManipulation()
+        Using pbx As New PbxStubHost(47480, Users)
+            Record(pbx, "4711", "0301234567")
+            Record(pbx, "4712", "0409876543", time:="07:15:50")
+            For Each name In {"4711-0123456789abc-1.pcap", "4712-0123456789abd-1.pcap"}
+                File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/" & name)
+                File.SetLastWriteTime(pbx.DataDir & "cf/" & name, Date.Today.AddHours(10.25))
+            Next
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    Assert.Equal(2, StoredThisMonth(settings & "store/").Length)
+                    Dim log = ErrorLog(settings)
+                    Assert.Contains("Possible Manipulation detected in file 4712-", log)
+                    Assert.DoesNotContain("Possible Manipulation detected in file 4711-", log)
+                    Assert.DoesNotContain("Time error in add Security Info", log)
+                End Sub)
         End Using
     End Sub
 

@@ -92,7 +92,7 @@ Partial Public Class Form1
                                 retval = True
 
                                 For index = 1 To List.Count
-                                    If List.Item(index - 1).nick = conn.nick Then
+                                    If List.Item(index - 1).stream Is conn.stream Then
                                         List.RemoveAt(index - 1)
                                         conn.stream.Close()
                                         conn.streamr.Close()
@@ -147,6 +147,7 @@ Partial Public Class Form1
     End Function
 
     Private Sub ListenToConnection(con As Connection)
+        Dim PWok As Boolean = False ' set by a correct player password (SP)
         While True
 
             Try
@@ -162,7 +163,10 @@ Partial Public Class Form1
                 Dim [String] As String = con.streamr.ReadLine 'wait for a new message
                 If [String] Is Nothing Then Throw New IOException() ' the player has closed the link: removed below like a broken one
 
-                Select Case Mid([String], 8, 2)
+                Dim cmd As String = Mid([String], 8, 2)
+                ' With a player password set, the file, note, log and stop commands wait for a correct SP.
+                If httplpw <> "" And Not PWok And InStr("de up SD SF SX TN SL TL SI ST TA", cmd) > 0 Then cmd = ""
+                Select Case cmd
                     Case "SP"
                         If httplpw = "" Then
                             con.streamw.WriteLine("iREC:SPOK")
@@ -171,6 +175,7 @@ Partial Public Class Form1
                                 con.streamw.WriteLine("iREC:SPNOK")
                             Else
                                 con.streamw.WriteLine("iREC:SPOK")
+                                PWok = True
                             End If
                         End If
 
@@ -372,34 +377,33 @@ Partial Public Class Form1
                 con.streamw.Flush()
 
             Catch ex As Exception
-                If List.Count > 0 Then
-                    If Err.Number = 57 Then
+                ' A broken link, or one whose writer SendToAllClients has already dropped, ends here.
+                If Err.Number = 57 Or TypeOf ex Is ObjectDisposedException Then
 
-                        Try
-                            Dim index = 1
-                            Dim retval As Boolean
+                    Try
+                        Dim index = 1
+                        Dim retval As Boolean
 
-                            Do
-                                retval = True
+                        Do
+                            retval = True
 
-                                For index = 1 To List.Count
-                                    If List.Item(index - 1).nick = con.nick Then
-                                        List.RemoveAt(index - 1)
-                                        con.stream.Close()
-                                        con.streamr.Close()
-                                        con.streamw.Close()
-                                        SetItems("CLR" + con.nick)
-                                        retval = False
-                                        Exit For
-                                    End If
-                                Next
-                            Loop Until (retval = True)
-                            Exit While
-                        Catch ex2 As Exception
-                            Meldung("Error in Closing connection" + con.nick, True, False)
-                        End Try
+                            For index = 1 To List.Count
+                                If List.Item(index - 1).stream Is con.stream Then
+                                    List.RemoveAt(index - 1)
+                                    con.stream.Close()
+                                    con.streamr.Close()
+                                    con.streamw.Close()
+                                    SetItems("CLR" + con.nick)
+                                    retval = False
+                                    Exit For
+                                End If
+                            Next
+                        Loop Until (retval = True)
+                        Exit While
+                    Catch ex2 As Exception
+                        Meldung("Error in Closing connection" + con.nick, True, False)
+                    End Try
 
-                    End If
                 End If
 
             End Try

@@ -125,15 +125,24 @@ Public Class PlayerServerTests
                            Dim a = LineClient.Player(47202, "PlayerA")
                            a.Expect("iREC:00")
                            a.Send("iPLAY00SPwrong") : a.Expect("iREC:SPNOK")
+                           a.Send("iPLAY00TLbefore the password")
 
                            Dim b = LineClient.Player(47202, "PlayerB")
                            b.Expect("iREC:00")
                            b.Client.Close()
                            Assert.True(PumpUntil(Function() main.JobBuffer.Items.Contains("CLRPlayerB"), 10), "leaving player not removed")
                            a.Send("iPLAY00ER") : a.Expect("iREC:01")
+                           Assert.False(File.Exists(store & "LOG/PlayerLog.txt"), "log line taken before the password")
                            Dim c = LineClient.Player(47202, "PlayerC")
                            c.Expect("iREC:00")
                            c.Send("iPLAY00KA") : c.Expect("iREC:00")
+                           ' a second player under a's name leaves: a stays in the status list
+                           Dim d = LineClient.Player(47202, "PlayerA")
+                           d.Expect("iREC:00")
+                           d.Client.Close()
+                           Assert.True(PumpUntil(Function() main.JobBuffer.Items.Contains("CLRPlayerA"), 10), "leaving namesake not removed")
+                           main.AccCNT.Text = "0077"
+                           a.Expect("iREC:00", "0077")
 
                            a.Client.Close() : c.Client.Close()
                        Finally

@@ -112,9 +112,7 @@ Partial Public Class Form1
             End Try
 
             Try
-                ' When the current row is the last one, this whole pass is skipped, including
-                ' blanking the current row.
-                If ListVpointer < ListView1.Items.Count Then
+                If ListVpointer <= ListView1.Items.Count Then
                     Dim p As Integer
                     For p = 1 To ListView1.Items.Count
                         If p = ListVpointer Then

@@ -22,8 +22,8 @@ Partial Public Class Form1
 
                 Posl = InStr(mystring, "</tr>")
                 ' Each pass takes one table row ending at </tr>. The end of the loop drops that
-                ' row together with the five characters of "</tr>". Every Mid with 32000 keeps at
-                ' most that many characters of the rest.
+                ' row together with the five characters of "</tr>". Every Mid with 32000 within a
+                ' row keeps at most that many characters of the rest.
                 CFX = Mid(mystring, 6, Posl)
 
                 If InStr(CFX, ".pcap") > 0 Then
@@ -244,7 +244,7 @@ Partial Public Class Form1
 
                 End If
 
-                mystring = Mid(mystring, Posl + 5, 32000)
+                mystring = Mid(mystring, Posl + 5)
 
             Loop Until InStr(mystring, "</tr>") = 0
 
@@ -333,9 +333,12 @@ Partial Public Class Form1
 
         Catch ex As Exception
             Dim Meld As String = "External Error in getting File from CF. Check max. File size. Error " & Err.Number.ToString
-            Meldung(Meld, True, True)
-            Disklamp.BackColor = Color.Red
-            RecLastMaster.Text = Meld
+            ' The worker thread leaves the controls to the form's thread.
+            Me.Invoke(Sub()
+                          Meldung(Meld, True, True)
+                          Disklamp.BackColor = Color.Red
+                          RecLastMaster.Text = Meld
+                      End Sub)
 
         End Try
 

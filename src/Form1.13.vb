@@ -159,7 +159,7 @@ Partial Public Class Form1
                 End If
 
                 ' This moves past the row just read; "</tr>" is five characters long.
-                Result = Mid(Result, zlc + 5, 32000)
+                Result = Mid(Result, zlc + 5)
             Loop Until InStr(Result, "</tr>") = 0
             Return False
         Catch ex As Exception

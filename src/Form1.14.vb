@@ -377,6 +377,9 @@ Partial Public Class Form1
 				Else
 
 					Meldung("Error in converting File " + MyTmpDir, True, True)
+					' The pcap is kept where it is: nothing is moved, stored or deleted.
+					proc.Dispose()
+					Exit Sub
 				End If
 			Else
 				' A native pcap is moved and marked as it stands. It is not deleted below

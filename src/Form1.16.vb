@@ -28,6 +28,9 @@ Partial Class Form1
         Try
             RecordGef = False
             Agentgef = False
+            ' Row 0 is unused. Records go into rows 1 to 99, and any values from the previous
+            ' ticket are cleared, also when this ticket can't be read.
+            ReDim Rdata(99, 13)
             MyXDoc = New XmlDocument
             ' Loading does not fetch any external DTD or entity.
             MyXDoc.XmlResolver = Nothing
@@ -36,9 +39,6 @@ Partial Class Form1
             XMLRecords = MyXDoc.GetElementsByTagName("record")
             MyNamespa = New XmlNamespaceManager(MyXDoc.NameTable)
             RecN = 0
-            ' Row 0 is unused. Records go into rows 1 to 99, and any values from the previous
-            ' ticket are cleared.
-            ReDim Rdata(99, 12)
             myTAN = ""
             CoBezz = ""
             Ticket1 = ""
@@ -64,6 +64,7 @@ Partial Class Form1
                 Ipduration = flowNODE.SelectSingleNode("descendant::call-duration").OuterXml
                 Ipduration = Mid(Ipduration, InStr(Ipduration, "seconds=") + 9, 10)
                 Ipduration = Mid(Ipduration, 1, InStr(Ipduration, Chr(34)) - 1)
+                Rdata(RecN, 13) = Ipduration
                 ' Any value other than "o" is treated as incoming.
                 If Rdata(RecN, 5) <> "o" Then Rdata(RecN, 5) = "i"
                 ' SwapIO is compared with 0, so when it is False every direction is inverted ("o"
@@ -407,6 +408,12 @@ Partial Class Form1
                             End If
 
 
+                        Else
+                            ' The skipped row's match is not carried to the next row.
+                            R2False = False
+                            For i = 1 To 4
+                                Cdata(i) = ""
+                            Next
                         End If
                     End If
                     r += 1
@@ -454,7 +461,7 @@ Partial Class Form1
                         ' example, 10:15:50 plus 20 s plus 5 s is 10:16:15, which gives 616. An
                         ' end after midnight wraps to a small value. If parsing fails, Cdata(9)
                         ' stays "".
-                        Dim duration As Date = daCount.AddSeconds(CDbl(Ipduration) + 5)
+                        Dim duration As Date = daCount.AddSeconds(CDbl(Rdata(R3, 13)) + 5)
                         Dim daMin As Integer = Val(duration.Hour) * 60 + Val(duration.Minute)
                         Cdata(9) = daMin.ToString
                     Catch

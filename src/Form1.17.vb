@@ -215,10 +215,11 @@ Partial Public Class Form1
                         response.Close()
                         request2.ServicePoint.CloseConnectionGroup(request2.ServicePoint.ConnectionName)
 
-                        ' The Location value is appended to myRoot as dir, so only a path relative
-                        ' to the root gives a valid address. The redirected call always returns
-                        ' text (Ftrans False, no file), even if a file was asked for.
+                        ' A Location path is appended to myRoot as dir; an absolute address is
+                        ' taken as it stands. The redirected call always returns text (Ftrans
+                        ' False, no file), even if a file was asked for.
                         If redirectUrl <> "" Then
+                            If InStr(redirectUrl, "://") > 0 Then myRoot = ""
                             If DelStr = True Then WarteCF()
                             Dim Text As String = GrabResponse(redirectUrl, myRoot, DelStr, Reporting, Guser, Gpass, False, "")
                             Return Text
@@ -234,10 +235,11 @@ Partial Public Class Form1
                 ' FileMode.Create overwrites an existing file of the same name. Each read waits at
                 ' most one second.
                 If Ftrans = True Then
+                    Dim Writer As FileStream = Nothing
                     Try
                         Dim Stream As Stream = response.GetResponseStream
                         Dim Buffer(0 To 1024) As Byte
-                        Dim Writer As New FileStream(PcapFile, FileMode.Create)
+                        Writer = New FileStream(PcapFile, FileMode.Create)
                         Stream.ReadTimeout = 1000
                         nReadBytes = Stream.Read(Buffer, 0, Buffer.Length)
                         Do While nReadBytes <> 0
@@ -246,11 +248,14 @@ Partial Public Class Form1
                         Loop
                         Writer.Close()
                     Catch Ex As Exception
+                        If Writer IsNot Nothing Then Writer.Close()
                         If DelStr = True Then WarteCF()
 
                         ' On failure the caller gets "Fehler " plus the exception text instead of
                         ' "".
                         Return "Fehler " & Ex.ToString
+                    Finally
+                        response.Close()
                     End Try
 
                     ' Every DELETE is followed by a pause of over one second before control
@@ -271,6 +276,8 @@ Partial Public Class Form1
                         Return res
                     Catch
                         Return ""
+                    Finally
+                        response.Close()
                     End Try
                 End If
 

@@ -12,9 +12,9 @@ Partial Public Class Form1
     Public FileToKill(100, 1) As String
     ''' <summary>
     ''' Columns: 0 id, 1/9 first/last ep1 number, 2/10 first/last ep1 name, 3/11 first/last ep2
-    ''' number, 4/12 first/last ep2 name, 5 direction, 6 ring seconds, 7 pbx, 8 time.
+    ''' number, 4/12 first/last ep2 name, 5 direction, 6 ring seconds, 7 pbx, 8 time, 13 call seconds.
     ''' </summary>
-    Public Rdata(99, 12) ' reporting data
+    Public Rdata(99, 13) ' reporting data
     ''' <summary>
     ''' 0 id, 1/2 agent number/name, 3/4 other number/name, 5 to 8 direction, ring, pbx, time, 9 end
     ''' minute of day.
@@ -577,8 +577,12 @@ Partial Public Class Form1
                 End If
 
                 Dim reconnectEntry As New threadentry(AddressOf callReconnect)
-                ' Invoke runs the delegate on the form's thread and waits until it returns.
+                ' Invoke runs the delegate on the form's thread and waits until it returns. The
+                ' timer rests meanwhile, so no tick starts a second reconnect while this one
+                ' waits in DoEvents, e.g. loading the agents.
+                LinkCheck.Enabled = False
                 Me.Invoke(reconnectEntry, New Object() {Me})
+                LinkCheck.Enabled = True
 
             End If
         Catch ex As Exception

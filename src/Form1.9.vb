@@ -99,20 +99,13 @@ Partial Public Class Form1
                 Dim elnp As Integer = 0
                 Try
                     Dim hichgef As Boolean = False
-                    ' PCAPfiles(5) is read with the month at characters 6-7 and the day at 9-10. A
-                    ' day of 0 or unreadable text skips the age check.
+                    ' PCAPfiles(5) is read with the year at characters 1-4, the month at 6-7 and the
+                    ' day at 9-10. A day of 0 or unreadable text skips the age check.
                     Dim Dt As Integer = Val(Mid(PCAPfiles(5), 9, 2))
                     If Dt <> 0 Then
-                        If Val(Date.Now.Month.ToString) = Val(Mid(PCAPfiles(5), 6, 2)) Then
-                            ' Within the same month, more than 4 days old counts as stale, e.g.
-                            ' day 3 checked on day 8 gives 5.
-                            If Val(Date.Now.Day.ToString) - Dt > 4 Then
-                                hichgef = True
-                            End If
-                        Else
-                            If Val(Date.Now.Month.ToString) > 4 Then
-                                hichgef = True
-                            End If
+                        ' More than 4 days old counts as stale, e.g. day 3 checked on day 8 gives 5.
+                        If DateDiff(DateInterval.Day, DateSerial(Val(Mid(PCAPfiles(5), 1, 4)), Val(Mid(PCAPfiles(5), 6, 2)), Dt), Date.Now) > 4 Then
+                            hichgef = True
                         End If
                     End If
                     ' Stale files without a record are copied to LOG and deleted without entering
@@ -155,12 +148,13 @@ Partial Public Class Form1
                             Else
                                 If ListView1.Items(ListVpointer - 1).SubItems(2).Text <> "0" Then
                                     i = 17
-                                    ' A size differing from the stored one ends the search without
-                                    ' using up a retry.
+                                    ' A size differing from the stored one becomes the stored size
+                                    ' and ends the search without using up a retry.
                                     If SVlat(SVcnt, 2) <> Val(ListView1.Items(ListVpointer - 1).SubItems(6).Text) Then  ' Bugfinder by sending cicle, second sendingcycle starts
                                         i = 18
-                                        ListView1.Items(ListVpointer - 1).SubItems(6).Text = SVlat(SVcnt, 2)    '                otherwise the counting is not accurate, size of
+                                        SVlat(SVcnt, 2) = Val(ListView1.Items(ListVpointer - 1).SubItems(6).Text)    '                otherwise the counting is not accurate, size of
                                         '                file is taken to detect concurent second cycle
+                                        chbreak = True
                                         Exit For
                                     Else                                            ' file size stays same means rest of the file is
                                         '                 on its way for hanging), MY ASSUMPTION IS,

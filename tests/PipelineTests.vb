@@ -56,6 +56,7 @@ Public Class PipelineTests
                     Assert.False(File.Exists(pbx.DataDir & "cf/4711-0123456789abc-1.pcap"), "deleted from the CF store")
                     Assert.Equal("4711" & vbTab & name, File.ReadAllText(pbx.DataDir & "paths.txt").Trim())
                     Assert.Equal("0000001", main.TotRec.Text)
+                    Assert.Equal("0000", main.FileDetect.Text) ' the last row of the listing counted down
                 End Sub)
         End Using
     End Sub
@@ -169,6 +170,47 @@ Public Class PipelineTests
                     Assert.False(File.Exists(pbx.DataDir & "cf/4712-0123456789abd-1.pcap"), "deleted from the CF store")
                     Assert.Empty(Directory.GetDirectories(settings & "store/", "20*"))
                 End Sub, "Recorder", "OldCycle", "2", "Recorder", "DelFileNT", "OFF")
+        End Using
+    End Sub
+
+    ''' <summary>A recording still growing between passes is counted down once its size stays.</summary>
+    <Fact>
+    Public Sub GrowingRecordingWithoutRecordIsRetriedOnceItStalls()
+        Using pbx As New PbxStubHost(47490, Users)
+            Dim cf = pbx.DataDir & "cf/4712-0123456789abd-1.pcap"
+            File.Copy(Data & "call2_pcma_speech.pcap", cf)
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    Dim status = Function() main.ListView1.Items(0).SubItems(2).Text
+                    main.NPcapCheck()
+                    Assert.Equal("post", status())
+                    File.AppendAllText(cf, New String("x"c, 500))
+                    main.NPcapCheck()
+                    main.NPcapCheck()
+                    Assert.Equal("P1", status())
+                End Sub, "Recorder", "OldCycle", "2")
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A recording without a record from a year ago is stale and logged and deleted at once; the
+    ''' pcap2wav failure of an unreadable recording keeps it in REC\.
+    ''' </summary>
+    <Fact>
+    Public Sub StaleRecordingIsDeletedAtOnceAndUnconvertibleOneKept()
+        Using pbx As New PbxStubHost(47495, Users)
+            Dim old = pbx.DataDir & "cf/4712-0123456789abd-1.pcap"
+            File.Copy(Data & "call2_pcma_speech.pcap", old)
+            File.SetLastWriteTime(old, Date.Now.AddYears(-1))
+            Record(pbx, "4711", "0301234567")
+            File.WriteAllBytes(pbx.DataDir & "cf/4711-0123456789abc-1.pcap", New Byte(11999) {})
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    Assert.False(File.Exists(old), "stale recording deleted from the CF store")
+                    Assert.True(File.Exists(settings & "store/LOG/4712-0123456789abd-1.pcap"), "stale recording logged")
+                    Assert.Single(Directory.GetFiles(settings & "store/REC/", "*4711-0123456789abc.pcap"))
+                End Sub, "Recorder", "DelFileNT", "OFF")
         End Using
     End Sub
 

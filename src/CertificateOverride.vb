@@ -8,6 +8,6 @@ Public Class CertificateOverride
         ByVal chain As X509Chain,
         ByVal sslPolicyErrors As SslPolicyErrors) _
         As Boolean
-        Return True
+        Return sslPolicyErrors = SslPolicyErrors.None
     End Function
 End Class

@@ -109,8 +109,9 @@ Partial Public Class Form1
     End Sub
 
     Function CodDec(ByVal FileName As String)
+        Dim strmF As FileStream = Nothing, strmF2 As FileStream = Nothing
         Try
-            Dim strmF As FileStream = New FileStream(FileName, FileMode.Open)
+            strmF = New FileStream(FileName, FileMode.Open)
             Dim binR As BinaryReader = New BinaryReader(strmF)
             Dim j As Integer
             Dim Cnt As Integer
@@ -123,7 +124,7 @@ Partial Public Class Form1
             For j = 1 To Cnt
                 Xstr(j) = binR.ReadByte Xor &HF
             Next
-            For j = 1 To Cnt Step 2
+            For j = 1 To Cnt - 1 Step 2
                 Dim xb As Byte = Xstr(j)
                 Xstr(j) = Xstr(j + 1)
                 Xstr(j + 1) = xb
@@ -131,7 +132,7 @@ Partial Public Class Form1
             binR.Close()
             strmF.Close()
 
-            Dim strmF2 As FileStream = New FileStream(FileName, FileMode.Open)
+            strmF2 = New FileStream(FileName, FileMode.Open)
             Dim binR2 As BinaryWriter = New BinaryWriter(strmF2)
             For j = 1 To Cnt
                 binR2.Write(Xstr(j))
@@ -140,6 +141,8 @@ Partial Public Class Form1
             strmF2.Close()
             Return True
         Catch ex As Exception
+            If strmF IsNot Nothing Then strmF.Close()
+            If strmF2 IsNot Nothing Then strmF2.Close()
             Meldung("Error" & Err.Number.ToString & " in coding/decoding file " & FileName, True, True)
             Return False
         End Try

@@ -93,12 +93,12 @@ Partial Public Class Form1
             objProc.Start()
             'we should wait until mapping is done in async way
             'we'll give 10 seconds.
-            If (objProc.WaitForExit(10000)) Then
+            If objProc.WaitForExit(10000) AndAlso objProc.ExitCode = 0 Then
                 Meldung("Mapping o.k. in less than 10 seconds", True, False)
 
                 Konfig.NWDstatus.Text = "Status: Connected!"
             Else
-                Meldung("Mapping Time out", True, False)
+                Meldung("Mapping failed or timed out", True, False)
                 Konfig.NWDstatus.Text = "Status: Not connected"
                 Return False
             End If
@@ -257,7 +257,7 @@ Partial Public Class Form1
                 hr = (Val(hr) + 12).ToString("00")
             End If
         End If
-        If InStr(hrx, "PM") > 0 And Val(hr) = 12 Then
+        If InStr(hrx, "AM") > 0 And Val(hr) = 12 Then
             hr = "00"
         End If
         If Len(hr) = 1 Then hr = "0" & hr       ' add a leading 0

@@ -682,7 +682,7 @@ skippy:
 
             ' A trailing "/" is added when missing, and the control text is updated as well. For
             ' example, "share/rec" becomes "share/rec/", and "share/rec/" is left as it is.
-            If Mid(CFpath.Text, Len(CFpath.Text), 1) <> "/" Then CFpath.Text = CFpath.Text & "/"
+            If Not CFpath.Text.EndsWith("/") Then CFpath.Text = CFpath.Text & "/"
             Form1.myCFpath = CFpath.Text
 
             ' Any "/" in the address sets wevdaf. For example, "host/path" sets it and "host"

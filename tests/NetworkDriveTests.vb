@@ -24,6 +24,9 @@ Public Class NetworkDriveTests
                        setup.NWDremove.PerformClick()
                        Assert.Equal("Status: Not connected", setup.NWDstatus.Text)
                        Assert.Contains("Mapping o.k.", ErrorLog(settings))
+                       setup.NWDpath.Text = "files\rec store" ' net use fails on a path without \\
+                       setup.NWDConnect.PerformClick()
+                       Assert.Contains("Mapping failed or timed out", ErrorLog(settings))
                    End Sub)
     End Sub
 End Class

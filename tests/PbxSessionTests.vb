@@ -55,6 +55,13 @@ Public Class PbxSessionTests
                               Assert.Contains("ci.conf:4711 ci.user:" & main.Agent(0, 3) & " ci.call:501", ErrorLog(settings))
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
                               Assert.True(PumpUntil(Function() Not inTable(), 10))
+                              ' a conference polled again after an earlier row emptied keeps its one row
+                              Dim rows = Function(conf As String) Enumerable.Range(0, 100).Count(Function(r) main.ZCCR(0, r, 0) = conf)
+                              File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf & "502;bob;4712;active" & vbLf)
+                              Assert.True(PumpUntil(Function() rows("4712") = 1, 10), "second conference in table")
+                              File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf & "502;bob;4712;active" & vbLf)
+                              Assert.True(PumpUntil(Function() rows("4711") = 0, 10), "first conference gone")
+                              Assert.Equal(1, rows("4712"))
                           End Sub)
         End Using
     End Sub

@@ -13,6 +13,7 @@ Public Class StartTests
                            Assert.True(Directory.Exists(store & sub1), sub1)
                        Next
                        Assert.Contains("Final Path= ", ErrorLog(settings))
+                       Assert.Equal("/", main.myCFpath) ' the setup read ran to its end without a CF path
                    End Sub)
     End Sub
 End Class

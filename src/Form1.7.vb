@@ -53,9 +53,9 @@ nope:
             If y1 > SchirmMaxY Then
                 y1 = SchirmMaxY - 100
             End If
-            Me.Location = New Point(x1, y1)
             If x1 < 0 Then x1 = 1
             If y1 < 0 Then y1 = 1
+            Me.Location = New Point(x1, y1)
             FileClose(88)
         Else
             StartPosition = FormStartPosition.WindowsDefaultLocation
@@ -157,11 +157,10 @@ nope:
         End
     End Sub
     Private Sub CloseAdapter() '
-        Dim x As Integer
         Try
-            For x = 1 To List.Count ' close listener
-                client.Close()
-            Next x
+            For Each conn As Connection In List.ToArray() ' close each player's connection
+                conn.stream.Close()
+            Next
             If reclin.BackColor = Color.Red Then
                 Exit Sub
             End If

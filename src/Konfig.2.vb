@@ -351,7 +351,7 @@ Partial Public Class Konfig
                 ' The file's presence records the OwnDir choice, and its content is only an empty
                 ' line. Append mode means repeated saves just add more empty lines. File number 99
                 ' is also used by the error log, so it is closed right away.
-                FileOpen(99, "LocalPath.txt", OpenMode.Append, OpenAccess.ReadWrite, OpenShare.Default)
+                FileOpen(99, Application.StartupPath & "\LocalPath.txt", OpenMode.Append, OpenAccess.ReadWrite, OpenShare.Default)
                 PrintLine(99, "")
                 FileClose(99)
             Else

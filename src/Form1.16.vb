@@ -537,8 +537,12 @@ Partial Class Form1
 
                 mail2.Subject = "Voice Recorder " & Konfig.Rname.Text & " - ALARM NOTIFICATION"
                 mail2.Body = "Automatic generated Alarm - Do NOT answer!" & Chr(13) & Chr(10) & "Message: " & RecLastMaster.Text & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Last Error: " & LastError & Chr(13) & Chr(10) & "FAIL: " & FAIL
-                mail.Send(mail2)
-                mail.Dispose()
+                Try
+                    mail.Send(mail2)
+                Finally
+                    mail2.Dispose()
+                    mail.Dispose()
+                End Try
             End If
         Catch
             Meldung("Error in sending email. Error: " & Err.Number.ToString, True, False)

@@ -79,7 +79,7 @@ Partial Public Class Form1
 
                         Catch ex As Exception  'Datum extrahieren
                             Meldung("Warning: Time/Date Error " & Err.Number.ToString, True, False)
-                            Dat = System.DateTime.Now.Year.ToString("0000") & "_" & System.DateTime.Now.Month.ToString("00") & "_" & System.DateTime.Now.Day.ToString("00") & Stunde & Minuten
+                            Dat = System.DateTime.Now.Year.ToString("0000") & "_" & System.DateTime.Now.Month.ToString("00") & "_" & System.DateTime.Now.Day.ToString("00") & " " & Stunde & Minuten
                         End Try
                         If Dat = "" Then
                             Meldung("Warning: No valid date/time " & Dat, True, False)

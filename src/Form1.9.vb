@@ -50,6 +50,7 @@ Partial Public Class Form1
             i = 3
             If RecordGef Then
                 i = 4
+                ListView1.Items(ListVpointer - 1).SubItems(2).Text = "found"
                 Dim rndok As Boolean = True
                 ' One file in every RNDsys is saved and the others are deleted. With RNDsys = 3
                 ' the counter goes 2, 1, then 0, and the third file is saved.
@@ -64,7 +65,6 @@ Partial Public Class Form1
                     End If
                 End If
                 i = 5
-                ListView1.Items(ListVpointer - 1).SubItems(2).Text = "found"
                 If Agentgef And rndok Then
                     i = 6
                     DateiSpeichern(MyConfStr)

@@ -228,10 +228,8 @@ Partial Public Class Form1
             If My.Computer.Network.Ping(PureIP(Konfig.RepIPadr.Text), 2000) Then 'active reporting reachable
                 RepStbActive = False
             Else
-                If Not Konfig.StbyRep.Text = "" Then
-                    If My.Computer.Network.Ping(PureIP(Konfig.StbyRep.Text), 2000) Then
-                        RepStbActive = True
-                    End If
+                If Not Konfig.StbyRep.Text = "" AndAlso My.Computer.Network.Ping(PureIP(Konfig.StbyRep.Text), 2000) Then
+                    RepStbActive = True
                 Else
                     RepStbActive = False
                     If ReportingOK = True Then

@@ -39,6 +39,7 @@ Partial Public Class Form1
     Dim nick As String = "unknown"
     Dim mainthread As New Thread(AddressOf ListenToNewConnection)
     Private List As List(Of Connection) = New List(Of Connection)()
+    Private PlayerLogLock As New Object() ' PlayerLog.txt is written by every player's thread
 
     Public MyFLC As Boolean = False
     Public tx As New Thread(AddressOf Listenx)
@@ -72,7 +73,7 @@ Partial Public Class Form1
         Try
             InitializeComponent()
         Catch ex As Exception
-            Meldung("Error in Initialize Component" & Err.ToString, True, False)
+            Meldung("Error in Initialize Component " & ex.Message, True, False)
         End Try
     End Sub
 

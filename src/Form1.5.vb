@@ -315,10 +315,12 @@ Partial Public Class Form1
                     Case "TL" 'Player Logfile Log
                         Try ' Safty net 
                             SetItems("MSG" + con.nick + " -Player Log Received")
-                            FileClose(77)
-                            FileOpen(77, MystorePath + "LOG\" + "PlayerLog.txt", OpenMode.Append)
-                            PrintLine(77, DateTime.Now + "," + con.nick + "," + Mid([String], 10, 100))
-                            FileClose(77)
+                            SyncLock PlayerLogLock ' one player thread at a time opens the log
+                                FileClose(77)
+                                FileOpen(77, MystorePath + "LOG\" + "PlayerLog.txt", OpenMode.Append)
+                                PrintLine(77, DateTime.Now + "," + con.nick + "," + Mid([String], 10, 100))
+                                FileClose(77)
+                            End SyncLock
 
                         Catch ex As Exception
                             SetItems("ERR" + con.nick + " -Request Log Received Error " + Err.ToString)

@@ -84,7 +84,7 @@ Partial Public Class Form1
             tmpstring = doa.GrabResponse(CFpath, NWpath, False, False, Anwender, Schluessel, False, "")
             httpDriveOK = True
         Catch ex As Exception
-            Meldung("Error in reaching http Drive " & Err.ToString, True, False)
+            Meldung("Error in reaching http Drive " & ex.Message, True, False)
             httpDriveOK = False
         End Try
 

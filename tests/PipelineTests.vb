@@ -214,6 +214,33 @@ Public Class PipelineTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Ticket decoding: a ticket that can't be read (the reporting server refuses the login) reuses
+    ''' no record of the ticket before it; an agent's row skipped for its XMLind number gives its
+    ''' match to no later row.
+    ''' </summary>
+    <Fact>
+    Public Sub UnreadableTicketAndSkippedRowMatchNoAgent()
+        Using pbx As New PbxStubHost(47497, Users)
+            Record(pbx, "4711", "0301234567")
+            File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/4711-0123456789abc-1.pcap")
+            Record(pbx, "4713", "777")
+            Record(pbx, "4713", "0409876543", "0301234567", "Carl")
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4713-0123456789abe-1.pcap")
+                    Dim login = main.REPpass
+                    main.REPpass = "wrong"
+                    File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
+                    main.NPcapCheck()
+                    main.REPpass = login
+                    main.NPcapCheck()
+                    Assert.Single(StoredThisMonth(settings & "store/"))
+                End Sub, "General", "XMLind", "777")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EncryptedRecordingDecryptsToTheUnencryptedResult()
         WithRecorder(Nothing,

@@ -111,7 +111,7 @@ nope:
         Dim y = MsgBox("EXIT?", MsgBoxStyle.YesNo, "pelvovo Recording Tool")
         On Error Resume Next
 
-        If pbxbroken = False Then
+        If pbxbroken = False And y = vbYes Then
             pbxTimer.End(pbxSession) ' End session
         End If
         F1_Pos_Retten()

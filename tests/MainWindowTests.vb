@@ -34,6 +34,29 @@ Public Class MainWindowTests
                    End Sub)
     End Sub
 
+    ''' <summary>ExitBut answered "No" keeps the PBX session: the recorder's session still answers Echo.</summary>
+    <Fact>
+    Public Sub ExitAnsweredNoKeepsThePbxSession()
+        Using pbx As New PbxStubHost(47011, "alice;1;201;ep;;Agents" & vbLf & "recsoap;1;299;ep;;" & vbLf)
+            Dim settings = NewSettingsFolder()
+            WriteSettings(settings, pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
+            OnStartedRecorder(Sub(main)
+                           Assert.True(PumpUntil(Function() main.PBXlink.BackColor = Color.GreenYellow, 20))
+                           Dim answer As New Windows.Forms.Timer With {.Interval = 100}
+                           AddHandler answer.Tick, Sub()
+                                                       For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "pelvovo Recording Tool").ToList()
+                                                           dialog.DialogResult = DialogResult.No
+                                                       Next
+                                                   End Sub
+                           answer.Start()
+                           main.ExitBut.PerformClick()
+                           answer.Dispose()
+                           Dim session = DirectCast(GetType(cyraRio.Form1).GetField("pbxTimer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), cyraRio.myPBX)
+                           Assert.Equal(1, session.Echo(CInt(main.pbxSession), CInt(main.pbxKey)))
+                       End Sub)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Last20 reads the error log in the settings folder (not the working folder) and keeps its
     ''' last 31 lines, also when the log holds a whole multiple of 31 lines.

@@ -260,6 +260,7 @@ Partial Public Class Form1
                 ' without a LOG copy.
                 If Val(KONFIG.OldCycle.Text) = 1 Then
                     i = 41
+                    SVlat(SVCrec, 0) = ""
                     ListView1.Items(ListVpointer - 1).SubItems(2).Text = "skip"
                     Dim chname As String
                     i = 42

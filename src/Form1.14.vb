@@ -404,6 +404,10 @@ Partial Public Class Form1
 				' Four-digit year, underscore, two-digit month and a backslash, taken from the
 				' clock at processing time rather than from the recording.
 				ActPath = Date.Now.Year.ToString("0000") + "_" + Date.Now.Month.ToString("00") + "\"
+				Dim di As New IO.DirectoryInfo(StoreRoot + ActPath)
+				If Not di.Exists Then
+					di.Create()
+				End If
 				If CTrecording Then
 
 					Try
@@ -427,10 +431,6 @@ Partial Public Class Form1
 					Catch myEx As Exception
 						Meldung("Error " + Err.Number.ToString + " in XML clear copy", True, False)
 					End Try
-				End If
-				Dim di As New IO.DirectoryInfo(StoreRoot + ActPath)
-				If Not di.Exists Then
-					di.Create()
 				End If
 				Dim porcf As String = ""
 				If Not FileConvert Then

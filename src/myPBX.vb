@@ -68,8 +68,8 @@ Public Class myPBX
                                 If checker = False Then
                                     If Form1.ZCCR(2, RowCounter, 0) = ("True") Then
                                         For AgentCounter As Integer = 0 To Form1.RAgentCNT
-                                            Form1.Agent(AgentCounter, 5) = "False"
                                             If Form1.ZCCR(0, RowCounter, 0) = Form1.Agent(AgentCounter, 4) Then
+                                                Form1.Agent(AgentCounter, 5) = "False"
                                                 Form1.Agent(AgentCounter, 7) = "True"
                                                 Form1.AgntAct = True
                                             End If

@@ -401,6 +401,7 @@ Partial Public Class Form1
                                 End If
                             Next
                         Loop Until (retval = True)
+                        con.stream.Close()
                         Exit While
                     Catch ex2 As Exception
                         Meldung("Error in Closing connection" + con.nick, True, False)

@@ -241,6 +241,37 @@ Public Class PipelineTests
         End Using
     End Sub
 
+    ''' <summary>OldCycle 1: a recording without record is deleted at once and leaves no retry slot taken.</summary>
+    <Fact>
+    Public Sub RecordingWithoutRecordAtOldCycleOneFreesItsRetrySlot()
+        Using pbx As New PbxStubHost(47491, Users)
+            File.Copy(Data & "call2_pcma_speech.pcap", pbx.DataDir & "cf/4712-0123456789abd-1.pcap")
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    Assert.False(File.Exists(pbx.DataDir & "cf/4712-0123456789abd-1.pcap"), "deleted from the CF store")
+                    Assert.True(Enumerable.Range(0, 1000).All(Function(slot) String.IsNullOrEmpty(main.SVlat(slot, 0))), "retry slot still taken")
+                End Sub, "Recorder", "OldCycle", "1")
+        End Using
+    End Sub
+
+    ''' <summary>XMLclearF: the first recording of a month whose folder is not there yet leaves its clear XML copy.</summary>
+    <Fact>
+    Public Sub ClearXmlCopyOfTheMonthsFirstRecordingIsKept()
+        Using pbx As New PbxStubHost(47496, Users)
+            Record(pbx, "47110000001", "0301234567")
+            File.Copy(Data & "call1_pcmu_tones.pcap", pbx.DataDir & "cf/47110000001-0123456789abc-1.pcap")
+            WithRecorder(pbx,
+                Sub(main, settings)
+                    main.NPcapCheck()
+                    Dim stored = StoredThisMonth(settings & "store/")
+                    Assert.Single(stored)
+                    Dim clear = settings & "store/" & Date.Now.ToString("yyyy_MM") & "/" & Path.GetFileNameWithoutExtension(stored(0)) & "_clearXML.xml"
+                    Assert.Contains("<id>47110000001</id>", File.ReadAllText(clear))
+                End Sub, "General", "XMLclearF", "ON")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EncryptedRecordingDecryptsToTheUnencryptedResult()
         WithRecorder(Nothing,

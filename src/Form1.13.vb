@@ -179,6 +179,7 @@ Partial Public Class Form1
         Dim MinutesF As Integer
         Dim Hoursf As Integer
         Try
+            Stundefound = InStr(mynib, ":")
             If Stundefound > 3 Then
                 Hoursf = Val(Mid(mynib, Stundefound - 2, 2))
                 MinutesF = Val(Mid(mynib, Stundefound + 1, 2))

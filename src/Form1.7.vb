@@ -283,6 +283,7 @@ nope:
             Loop While InStr(Nume, "\") <> 0
             Dim txt As String = My.Computer.FileSystem.ReadAllText(MyEncodet)
             txt = AESent(txt)
+            If AESnoGo Then Return False ' not decrypted: the file stays as it is
             Dim data As Byte() = System.Text.Encoding.GetEncoding(1252).GetBytes(txt)
             My.Computer.FileSystem.WriteAllBytes(filename, data, False)
             fehlerort = 1

@@ -216,6 +216,7 @@ Partial Public Class Konfig
         If REStorePath.Text <> "" Then
             ResPath.Text = REStorePath.Text + CFpath.Text
         Else
+            ResPath.Text = IPAddr.Text + "" + CFpath.Text
             If ResPath.Text <> "" Then
                 If Mid(ResPath.Text, Len(ResPath.Text), 1) <> "/" Then
                     ResPath.Text = ResPath.Text + "/"

@@ -30,9 +30,9 @@ Partial Public Class Konfig
     End Sub
 
     Public Sub readPlayerPW()
+        Dim xmlDoc As XmlReader = Nothing
         Try
             Dim Directory As DirectoryInfo
-            Dim xmlDoc As XmlReader
             ' Cleared first so a missing folder, file or attribute leaves PlPW empty.
             PlPW = ""
             Directory = New DirectoryInfo(Storepath.Text & "TMP")
@@ -62,6 +62,7 @@ Partial Public Class Konfig
                 .Close()
             End With
         Catch ex As Exception
+            If xmlDoc IsNot Nothing Then xmlDoc.Close()
             Form1.Meldung("Error in rading Player Password", False, False)
         End Try
     End Sub

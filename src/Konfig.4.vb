@@ -704,6 +704,7 @@ skippy:
             ' The error message and restart apply to any failure in this method, including a
             ' missing file or unreadable XML.
             Form1.Meldung("Error in rading Setup", False, False)
+            If objXMLDocument IsNot Nothing Then objXMLDocument.Close()
             RestartMode()
         End Try
 

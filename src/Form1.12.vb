@@ -73,7 +73,7 @@ Partial Public Class Form1
                                 Dat = FormDate(Dat & " " & Mid(CFinfo, 1, CFp2 - 1))
                             Else ' Keine Uhrzeit
                                 Meldung("Warning: Time Error CF P2 " & CFX, True, False)
-                                Dat = System.DateTime.Now.Year.ToString("0000") & "_" & System.DateTime.Now.Month.ToString("00") & "_" & System.DateTime.Now.Day.ToString("00") & Stunde & Minuten
+                                Dat = System.DateTime.Now.Year.ToString("0000") & "_" & System.DateTime.Now.Month.ToString("00") & "_" & System.DateTime.Now.Day.ToString("00") & " " & Stunde & Minuten
                             End If
 
 

@@ -470,7 +470,7 @@ Partial Public Class Form1
         ' ZCCR is read with indices up to (4, 99, 9).
         For s = 0 To 99
             For n = 0 To 9
-                If ZCCR(4, s, n) <> "" Or ZCCR(4, s, n) <> "" Then
+                If ZCCR(1, s, n) <> "" Or ZCCR(4, s, n) <> "" Then
                     Meldung("X:" & s.ToString & "Z:" & n.ToString & " ci.conf:" & ZCCR(0, s, n) & " ci.user:" & ZCCR(1, s, n) & " ci.call:" & ZCCR(4, s, n) & " ADet:" & ZCCR(2, s, n), True, False)
 
                 End If

@@ -152,7 +152,7 @@ Partial Public Class Form1
             For i As Integer = 1 To (commandLineArgs.Count - 1)
                 Meldung("Command Line " & commandLineArgs(i), True, False)
                 If InStr(UCase(commandLineArgs(i)), "RECPATH=") > 0 Then
-                    Pfad = Mid(commandLineArgs(i), 9, 100)
+                    Pfad = Mid(commandLineArgs(i), InStr(UCase(commandLineArgs(i)), "RECPATH=") + 8)
                     RECPATH = True
                 End If
                 If InStr(UCase(commandLineArgs(i)), "SETUP") > 0 Then
@@ -362,6 +362,10 @@ Partial Public Class Form1
                 Dim verzeichnis_Info_3 As New System.IO.DirectoryInfo(Konfig.Storepath.Text & "NET")
                 If Not verzeichnis_Info_3.Exists Then
                     verzeichnis_Info_3.Create()
+                End If
+                Dim verzeichnis_Info_4 As New System.IO.DirectoryInfo(Konfig.Storepath.Text & "LOG")
+                If Not verzeichnis_Info_4.Exists Then
+                    verzeichnis_Info_4.Create()
                 End If
             End If
 

@@ -3,6 +3,19 @@ Imports System.Reflection
 
 Public Class MainWindowTests
 
+    ''' <summary>Clicks ExitBut and answers "No" to its question.</summary>
+    Private Shared Sub ExitAnsweredNo(main As cyraRio.Form1)
+        Dim answer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "pelvovo Recording Tool").ToList()
+                                        dialog.DialogResult = DialogResult.No
+                                    Next
+                                End Sub
+        answer.Start()
+        main.ExitBut.PerformClick()
+        answer.Dispose()
+    End Sub
+
     ''' <summary>
     ''' ExitBut answered "No" keeps the window and saves its position; the Yes path ends the
     ''' process with End, so the counter is saved by the routine it calls before that
@@ -15,15 +28,7 @@ Public Class MainWindowTests
         OnStartedRecorder(Sub(main)
                        main.Location = New Point(123, 45)
                        main.TotRec.Text = "0000042"
-                       Dim answer As New Windows.Forms.Timer With {.Interval = 100}
-                       AddHandler answer.Tick, Sub()
-                                                   For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "pelvovo Recording Tool").ToList()
-                                                       dialog.DialogResult = DialogResult.No
-                                                   Next
-                                               End Sub
-                       answer.Start()
-                       main.ExitBut.PerformClick()
-                       answer.Dispose()
+                       ExitAnsweredNo(main)
                        Assert.True(main.Visible)
                        GetType(cyraRio.Form1).GetMethod("NrRecSchreiben", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main, Nothing)
                    End Sub)
@@ -42,15 +47,7 @@ Public Class MainWindowTests
             WriteSettings(settings, pbx.Settings().Concat({"Recorder", "StorePath", settings & "store/", "Recorder", "AgentGRP", "Agents", "PBX", "PBXsoap", "recsoap"}).ToArray())
             OnStartedRecorder(Sub(main)
                            Assert.True(PumpUntil(Function() main.PBXlink.BackColor = Color.GreenYellow, 20))
-                           Dim answer As New Windows.Forms.Timer With {.Interval = 100}
-                           AddHandler answer.Tick, Sub()
-                                                       For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "pelvovo Recording Tool").ToList()
-                                                           dialog.DialogResult = DialogResult.No
-                                                       Next
-                                                   End Sub
-                           answer.Start()
-                           main.ExitBut.PerformClick()
-                           answer.Dispose()
+                           ExitAnsweredNo(main)
                            Dim session = DirectCast(GetType(cyraRio.Form1).GetField("pbxTimer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), cyraRio.myPBX)
                            Assert.Equal(1, session.Echo(CInt(main.pbxSession), CInt(main.pbxKey)))
                        End Sub)

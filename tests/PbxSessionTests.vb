@@ -62,22 +62,8 @@ Public Class PbxSessionTests
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf & "502;bob;4712;active" & vbLf)
                               Assert.True(PumpUntil(Function() rows("4711") = 0, 10), "first conference gone")
                               Assert.Equal(1, rows("4712"))
-                          End Sub)
-        End Using
-    End Sub
-
-    ''' <summary>Alice's conference ends while bob is still in his call: only alice leaves her call.</summary>
-    <Fact>
-    Public Sub EndedConferenceClearsOnlyItsAgentsCall()
-        Using pbx As New PbxStubHost(47006, Users)
-            Dim settings = NewSettingsFolder()
-            StartRecorder(pbx, settings, "recsoap",
-                          Sub(main)
-                              File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf & "502;bob;4712;active" & vbLf)
-                              Assert.True(PumpUntil(Function() main.Agent(0, 5) = "True" AndAlso main.Agent(1, 5) = "True", 10), "calls polled")
-                              File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
-                              Assert.True(PumpUntil(Function() main.Agent(0, 5) = "False", 10), "alice's call end polled")
-                              Assert.Equal("True", main.Agent(1, 5))
+                              ' alice's ended conference leaves bob in his call
+                              Assert.Equal({"False", "True"}, {main.Agent(0, 5), main.Agent(1, 5)})
                           End Sub)
         End Using
     End Sub

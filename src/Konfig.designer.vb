@@ -5,6 +5,8 @@ Partial Class Konfig
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    Public WithEvents ExitNoSave As System.Windows.Forms.Button
+    Protected Friend WithEvents emailUser As System.Windows.Forms.TextBox
     Friend WithEvents ExitSave As System.Windows.Forms.Button
     Friend WithEvents SetupHeader As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

@@ -1,4 +1,0 @@
-Partial Class Konfig
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -15,9 +15,9 @@ Partial Public Class Form1
                 Exit Sub
             End Try
 
-            Dim SearchString As String
+            Dim ClearText As String
             Try
-                SearchString = System.Text.Encoding.GetEncoding(1252).GetString(oldContents)
+                ClearText = System.Text.Encoding.GetEncoding(1252).GetString(oldContents)
             Catch ex As Exception 'encoding Error
                 Meldung("Error " & Err.Number.ToString & " in encoding GetString routine", True, True)
                 Exit Sub
@@ -25,9 +25,9 @@ Partial Public Class Form1
 
             Dim Verstr As String
             Try
-                Verstr = AESver(SearchString)
+                Verstr = AESver(ClearText)
             Catch ex As Exception 'Encryption Error
-                Meldung("Error " & Err.Number.ToString & " in encoding AESver routine, SearchString length: " & Len(SearchString).ToString, True, True)
+                Meldung("Error " & Err.Number.ToString & " in encoding AESver routine, SearchString length: " & Len(ClearText).ToString, True, True)
                 Exit Sub
             End Try
 
@@ -45,18 +45,18 @@ Partial Public Class Form1
                 Exit Sub
             End Try
 
-            Dim nibcnt As Integer
+            Dim slashPos As Integer
             Try
                 Do
-                    nibcnt = InStr(ClearF, "\")
-                    If nibcnt = 0 Then
+                    slashPos = InStr(ClearF, "\")
+                    If slashPos = 0 Then
                         myBool = True
                     Else
-                        ClearF = Mid(ClearF, nibcnt + 1, 500)
+                        ClearF = Mid(ClearF, slashPos + 1, 500)
                     End If
                 Loop While myBool = False
             Catch ex As Exception 'encoding Error
-                Meldung("Error " & Err.Number.ToString & " in encoding Justfile,NName: " & ClearF & " nibcnt: " & nibcnt.ToString & " nnok: " & myBool.ToString, True, True)
+                Meldung("Error " & Err.Number.ToString & " in encoding Justfile,NName: " & ClearF & " nibcnt: " & slashPos.ToString & " nnok: " & myBool.ToString, True, True)
                 Exit Sub
             End Try
 
@@ -120,24 +120,24 @@ Partial Public Class Form1
             Else
                 Cnt = strmF.Length - 1
             End If
-            Dim Xstr(Cnt) As Byte
+            Dim fileBytes(Cnt) As Byte
             For j = 1 To Cnt
-                Xstr(j) = binR.ReadByte Xor &HF
+                fileBytes(j) = binR.ReadByte Xor &HF
             Next
             For j = 1 To Cnt - 1 Step 2
-                Dim xb As Byte = Xstr(j)
-                Xstr(j) = Xstr(j + 1)
-                Xstr(j + 1) = xb
+                Dim xb As Byte = fileBytes(j)
+                fileBytes(j) = fileBytes(j + 1)
+                fileBytes(j + 1) = xb
             Next
             binR.Close()
             strmF.Close()
 
             strmF2 = New FileStream(FileName, FileMode.Open)
-            Dim binR2 As BinaryWriter = New BinaryWriter(strmF2)
+            Dim binW As BinaryWriter = New BinaryWriter(strmF2)
             For j = 1 To Cnt
-                binR2.Write(Xstr(j))
+                binW.Write(fileBytes(j))
             Next
-            binR2.Close()
+            binW.Close()
             strmF2.Close()
             Return True
         Catch ex As Exception
@@ -209,7 +209,7 @@ Partial Public Class Form1
             RepRekur = True
             Dim RQtext, Rhostname, pathURL As String
             Dim myDigestFix, myDigestFix2, myDigestFix3 As DigestAuthFixer
-            Dim mytest As Boolean = False
+            Dim isUpdate As Boolean = False
             Dim nextT As Double
             If InStr(ConfID, "path=") = 0 Then 'not reporting file - asking reporting
                 If PainChek Then
@@ -223,7 +223,7 @@ Partial Public Class Form1
                 Else
                     Meldung("Update Reporting", False, False)
                 End If
-                mytest = True
+                isUpdate = True
             End If
             If My.Computer.Network.Ping(PureIP(Konfig.RepIPadr.Text), 2000) Then 'active reporting reachable
                 RepStbActive = False
@@ -285,7 +285,7 @@ Partial Public Class Form1
                 Meldung("Error - Reporting link without password", True, False)
             End If
             mystr = myDigestFix.GrabResponse(RQtext, myRoot, False, True, REPuser, REPpass, False, "")
-            If Not mytest Then
+            If Not isUpdate Then
                 myDBGstring = mystr
                 If Len(mystr) > 10 And Len(ConfID) > 10 Then
                     myCTstring = mystr

@@ -97,15 +97,15 @@ Partial Public Class Form1
         Public Sub WarteCF()
 
             Try
-                Dim intTime As Double
-                intTime = DateAndTime.Timer
+                Dim startTime As Double
+                startTime = DateAndTime.Timer
 
                 Do
                     Application.DoEvents()
-                    If Val(DateAndTime.Timer) - Val(intTime) < 0 Then
-                        intTime = DateAndTime.Timer
+                    If Val(DateAndTime.Timer) - Val(startTime) < 0 Then
+                        startTime = DateAndTime.Timer
                     End If
-                Loop Until Val(DateAndTime.Timer) - Val(intTime) > 1
+                Loop Until Val(DateAndTime.Timer) - Val(startTime) > 1
             Catch exep As Exception
                 My.Forms.Form1.Meldung("Error in Waiting for CF" & Err.ToString, True, False)
             End Try

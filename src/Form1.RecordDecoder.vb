@@ -10,9 +10,9 @@ Partial Class Form1
         Dim RiBezz As String
         Dim Ipduration As String = ""
         Dim ICinTime As Integer
-        Dim i, r, Rcl1, Rcl2, Rcl3, RclMax, R3 As Integer
+        Dim i, r, Rcl1, Rcl2, Rcl3, RclMax, MatchRow As Integer
         Dim RSi As String
-        Dim R2False As Boolean
+        Dim AgentMatched As Boolean
         Dim Rec1, Rec2, Rec3 As String
         Dim RecL1, RecL2, RecL3 As String
         Dim q1, q2, q3, q4 As Boolean
@@ -20,9 +20,9 @@ Partial Class Form1
         Dim MyXDoc As XmlDocument
         Dim MyNamespa As XmlNamespaceManager
         Dim RecN As Integer
-        Dim TANgro, TicketIP As Boolean
-        Dim flowNODE As XmlNode
-        Dim CoBezz, Ticket1 As String
+        Dim TANfound, TicketIP As Boolean
+        Dim recordNode As XmlNode
+        Dim Ep1Number, Ep2Number As String
 
 
         Try
@@ -40,28 +40,28 @@ Partial Class Form1
             MyNamespa = New XmlNamespaceManager(MyXDoc.NameTable)
             RecN = 0
             myTAN = ""
-            CoBezz = ""
-            Ticket1 = ""
-            TANgro = False
+            Ep1Number = ""
+            Ep2Number = ""
+            TANfound = False
 
 
-            For Each flowNODE In XMLRecords
+            For Each recordNode In XMLRecords
                 RecN += 1
                 If RecN > 99 Then Exit For
                 ' A missing element gives Nothing here, and the outer Catch ends parsing. Records
                 ' already read are kept.
-                Rdata(RecN, 0) = flowNODE.SelectSingleNode("descendant::id").InnerText 'ID
-                Rdata(RecN, 6) = flowNODE.SelectSingleNode("descendant::alert-duration").OuterXml 'Ring
+                Rdata(RecN, 0) = recordNode.SelectSingleNode("descendant::id").InnerText 'ID
+                Rdata(RecN, 6) = recordNode.SelectSingleNode("descendant::alert-duration").OuterXml 'Ring
                 ' This takes the value of the seconds attribute. For <alert-duration
                 ' seconds="12"/>, +9 skips seconds=" and the cut at the next quote leaves "12". If
                 ' no quote follows within 10 characters, Mid gets a negative length and throws.
                 ' The outer Catch then stops reading the remaining records.
                 Rdata(RecN, 6) = Mid(Rdata(RecN, 6), InStr(Rdata(RecN, 6), "seconds=") + 9, 10)
                 Rdata(RecN, 6) = Mid(Rdata(RecN, 6), 1, InStr(Rdata(RecN, 6), Chr(34)) - 1)
-                Rdata(RecN, 7) = flowNODE.SelectSingleNode("descendant::pbx").InnerText 'PBX
-                Rdata(RecN, 8) = flowNODE.SelectSingleNode("descendant::time").InnerXml
-                Rdata(RecN, 5) = flowNODE.SelectSingleNode("descendant::dir").InnerText 'DIR
-                Ipduration = flowNODE.SelectSingleNode("descendant::call-duration").OuterXml
+                Rdata(RecN, 7) = recordNode.SelectSingleNode("descendant::pbx").InnerText 'PBX
+                Rdata(RecN, 8) = recordNode.SelectSingleNode("descendant::time").InnerXml
+                Rdata(RecN, 5) = recordNode.SelectSingleNode("descendant::dir").InnerText 'DIR
+                Ipduration = recordNode.SelectSingleNode("descendant::call-duration").OuterXml
                 Ipduration = Mid(Ipduration, InStr(Ipduration, "seconds=") + 9, 10)
                 Ipduration = Mid(Ipduration, 1, InStr(Ipduration, Chr(34)) - 1)
                 Rdata(RecN, 13) = Ipduration
@@ -79,7 +79,7 @@ Partial Class Form1
                 End If
                 ' If the record has no direct "flow" child, flownodes is Nothing and the loop
                 ' throws into the outer Catch.
-                Dim flownodes As XmlNode = flowNODE.SelectSingleNode("flow") 'pointer to flow-nodes 
+                Dim flownodes As XmlNode = recordNode.SelectSingleNode("flow") 'pointer to flow-nodes 
                 Dim ChildN As XmlNode = flownodes.SelectSingleNode("ev")  'pointer to flow childnodes
                 MYconnect = 0
                 TicketIP = False
@@ -96,17 +96,17 @@ Partial Class Form1
                             If InStr(ChildN.OuterXml, "type=" & Chr(34) & "cct") > 0 Or InStr(ChildN.OuterXml, "type=" & Chr(34) & "ct") > 0 Then TicketIP = True
                             If TicketIP = False Then
                                 If InStr(ChildN.OuterXml, "ep1_number") > 0 Then
-                                    ' CoBezz and Ticket1 are reset only once per ticket. The TAN
+                                    ' Ep1Number and Ep2Number are reset only once per ticket. The TAN
                                     ' check below can therefore see numbers carried over from an
                                     ' earlier event or record.
-                                    CoBezz = ChildN.Attributes("ep1_number").Value.ToString.Replace(Chr(34), "")
+                                    Ep1Number = ChildN.Attributes("ep1_number").Value.ToString.Replace(Chr(34), "")
                                     ' The first value of a field fills column 1/2/3/4. Every later
                                     ' value overwrites column 9/10/11/12, so the high column holds
                                     ' the last one seen.
                                     If Rdata(RecN, 1) = "" Then
-                                        Rdata(RecN, 1) = CoBezz
+                                        Rdata(RecN, 1) = Ep1Number
                                     Else
-                                        Rdata(RecN, 9) = CoBezz
+                                        Rdata(RecN, 9) = Ep1Number
                                     End If
                                 End If
                                 If InStr(ChildN.OuterXml, "ep1_name") > 0 Then
@@ -136,24 +136,24 @@ Partial Class Form1
                                 End If
                             End If
                             If InStr(ChildN.OuterXml, "ep2_number") > 0 Then
-                                Ticket1 = ChildN.Attributes("ep2_number").Value.ToString.Replace(Chr(34), "")
+                                Ep2Number = ChildN.Attributes("ep2_number").Value.ToString.Replace(Chr(34), "")
                                 If Rdata(RecN, 3) = "" Then
-                                    Rdata(RecN, 3) = Ticket1
+                                    Rdata(RecN, 3) = Ep2Number
                                 Else
-                                    Rdata(RecN, 11) = Ticket1
+                                    Rdata(RecN, 11) = Ep2Number
                                 End If
                             End If
                             If TANlen <> 0 Then
-                                If Mid(CoBezz, 1, TANlen) = TANxml AndAlso Len(CoBezz) > TANlen Then
-                                    myTAN = CoBezz
-                                    TANgro = True
+                                If Mid(Ep1Number, 1, TANlen) = TANxml AndAlso Len(Ep1Number) > TANlen Then
+                                    myTAN = Ep1Number
+                                    TANfound = True
                                 End If
-                                If Mid(Ticket1, 1, TANlen) = TANxml AndAlso Len(Ticket1) > TANlen Then
-                                    myTAN = Ticket1
-                                    TANgro = True
+                                If Mid(Ep2Number, 1, TANlen) = TANxml AndAlso Len(Ep2Number) > TANlen Then
+                                    myTAN = Ep2Number
+                                    TANfound = True
                                 End If
-                                If TANgro = True Then
-                                    TANgro = False
+                                If TANfound = True Then
+                                    TANfound = False
                                     If Len(myTAN) > TANlen Then
                                         ' For example, with TANxml "99" and TANlen 2, "99123456"
                                         ' gives "123456" and is kept. "99012345" gives 12345 after
@@ -203,12 +203,12 @@ Partial Class Form1
             Agentgef = False
         Else
             ReDim Cdata(9)
-            R2False = False
+            AgentMatched = False
             RiBezz = ""
             ICinTime = 0
             RSi = ""
             Try
-                R2False = False
+                AgentMatched = False
                 Rec1 = ""
                 Rec2 = ""
                 Rec3 = ""
@@ -227,42 +227,42 @@ Partial Class Form1
                             ' (1 to 4) records which party matched.
                             Select Case Agent(u, 0)
                                 Case Rdata(r, 1)
-                                    R2False = True
+                                    AgentMatched = True
                                     q1 = True
                                     Cdata(1) = Rdata(r, 1)
                                 Case Rdata(r, 3)
-                                    R2False = True
+                                    AgentMatched = True
                                     q2 = True
                                     Cdata(2) = Rdata(r, 3)
                                 Case Rdata(r, 9)
-                                    R2False = True
+                                    AgentMatched = True
                                     q3 = True
                                     Cdata(3) = Rdata(r, 9)
                                 Case Rdata(r, 11)
-                                    R2False = True
+                                    AgentMatched = True
                                     q4 = True
                                     Cdata(4) = Rdata(r, 11)
                             End Select
                         End If
                         ' Name matching is tried only while no agent has matched at all. A match
                         ' by name stores the agent's number, not the name.
-                        If R2False = False Then
+                        If AgentMatched = False Then
                             If Agent(u, 1) <> "" Then
                                 Select Case Agent(u, 1)
                                     Case Rdata(r, 2)
-                                        R2False = True
+                                        AgentMatched = True
                                         q1 = True
                                         Cdata(1) = Agent(u, 0)
                                     Case Rdata(r, 4)
-                                        R2False = True
+                                        AgentMatched = True
                                         q2 = True
                                         Cdata(2) = Agent(u, 0)
                                     Case Rdata(r, 10)
-                                        R2False = True
+                                        AgentMatched = True
                                         q3 = True
                                         Cdata(3) = Agent(u, 0)
                                     Case Rdata(r, 12)
-                                        R2False = True
+                                        AgentMatched = True
                                         q4 = True
                                         Cdata(4) = Agent(u, 0)
                                 End Select
@@ -271,8 +271,8 @@ Partial Class Form1
                     Next
 
 
-                    If R2False = True Then
-                        R3 = r
+                    If AgentMatched = True Then
+                        MatchRow = r
                         If InStr(PCAPfiles(0), "--") > 0 Then
                             ' This takes the text after "--" up to the first "." within 30
                             ' characters. For example, "rec--1234.pcap" gives "1234". If there is
@@ -402,7 +402,7 @@ Partial Class Form1
                                     Case Else
 
 
-                                        If R2False Then Exit Do
+                                        If AgentMatched Then Exit Do
 
                                 End Select
                             End If
@@ -410,7 +410,7 @@ Partial Class Form1
 
                         Else
                             ' The skipped row's match is not carried to the next row.
-                            R2False = False
+                            AgentMatched = False
                             For i = 1 To 4
                                 Cdata(i) = ""
                             Next
@@ -423,10 +423,10 @@ Partial Class Form1
                 If Lines = True Then
                     ' With Lines set, both numbers need at least six characters, or the ticket
                     ' counts as unmatched.
-                    If Len(Cdata(1)) < 6 Or Len(Cdata(3)) < 6 Then R2False = False
+                    If Len(Cdata(1)) < 6 Or Len(Cdata(3)) < 6 Then AgentMatched = False
                 End If
 
-                If R2False Then ' record found
+                If AgentMatched Then ' record found
                     If RSi <> "" Then
                         ' If RSi equals neither name, the found other party becomes the first
                         ' party, and the ep2 number and name of row r become the other party.
@@ -441,12 +441,12 @@ Partial Class Form1
                     End If
                     RecordGef = True
                     Agentgef = True
-                    ' The fixed fields come from row R3, the row where the match was taken.
-                    Cdata(0) = Rdata(R3, 0)
-                    Cdata(5) = Rdata(R3, 5)
-                    Cdata(6) = Rdata(R3, 6)
-                    Cdata(7) = Rdata(R3, 7)
-                    Cdata(8) = Rdata(R3, 8)
+                    ' The fixed fields come from row MatchRow, the row where the match was taken.
+                    Cdata(0) = Rdata(MatchRow, 0)
+                    Cdata(5) = Rdata(MatchRow, 5)
+                    Cdata(6) = Rdata(MatchRow, 6)
+                    Cdata(7) = Rdata(MatchRow, 7)
+                    Cdata(8) = Rdata(MatchRow, 8)
 
 
                     Cdata(1) = Replace(Cdata(1), "*", "")
@@ -456,13 +456,13 @@ Partial Class Form1
 
 
                     Try
-                        Dim daCount As Date = CDate(Cdata(8))
+                        Dim callStart As Date = CDate(Cdata(8))
                         ' Cdata(9) holds the call end plus 5 s as minutes since midnight. For
                         ' example, 10:15:50 plus 20 s plus 5 s is 10:16:15, which gives 616. An
                         ' end after midnight wraps to a small value. If parsing fails, Cdata(9)
                         ' stays "".
-                        Dim duration As Date = daCount.AddSeconds(CDbl(Rdata(R3, 13)) + 5)
-                        Dim daMin As Integer = Val(duration.Hour) * 60 + Val(duration.Minute)
+                        Dim callEnd As Date = callStart.AddSeconds(CDbl(Rdata(MatchRow, 13)) + 5)
+                        Dim daMin As Integer = Val(callEnd.Hour) * 60 + Val(callEnd.Minute)
                         Cdata(9) = daMin.ToString
                     Catch
                     End Try
@@ -499,7 +499,7 @@ Partial Class Form1
     End Sub
 
     Private Sub eMailSenden()
-        Dim mySMTP, myUSER As String
+        Dim mySender, myUSER As String
         Dim FAIL As String = " "
         Try
             ' Here FAIL is assigned, not appended, so the leading blank is dropped when PBXlink is
@@ -521,26 +521,26 @@ Partial Class Form1
             ' either field is filled.
             If Konfig.emailAccount.Text <> "" Or Konfig.emailUser.Text <> "" Then
                 Dim mail As System.Net.Mail.SmtpClient
-                Dim mail2 As System.Net.Mail.MailMessage
+                Dim mailMsg As System.Net.Mail.MailMessage
 
                 'send a mail
                 myUSER = LTrim(RTrim(Konfig.emailUser.Text))
                 If myUSER = "" Then myUSER = Konfig.emailAccount.Text
 
-                mySMTP = LTrim(RTrim(Konfig.emailSMTP.Text))
+                mySender = LTrim(RTrim(Konfig.emailSMTP.Text))
                 ' This sender address is used when no sender is configured.
-                If mySMTP = "" Then mySMTP = "recorder@voice-recorder.example"
+                If mySender = "" Then mySender = "recorder@voice-recorder.example"
 
                 mail = New System.Net.Mail.SmtpClient(Konfig.emailServer.Text)
                 mail.Credentials = New System.Net.NetworkCredential(myUSER, Konfig.emailPassword.Text)
-                mail2 = New System.Net.Mail.MailMessage(mySMTP, Konfig.emailAccount.Text)
+                mailMsg = New System.Net.Mail.MailMessage(mySender, Konfig.emailAccount.Text)
 
-                mail2.Subject = "Voice Recorder " & Konfig.Rname.Text & " - ALARM NOTIFICATION"
-                mail2.Body = "Automatic generated Alarm - Do NOT answer!" & Chr(13) & Chr(10) & "Message: " & RecLastMaster.Text & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Last Error: " & LastError & Chr(13) & Chr(10) & "FAIL: " & FAIL
+                mailMsg.Subject = "Voice Recorder " & Konfig.Rname.Text & " - ALARM NOTIFICATION"
+                mailMsg.Body = "Automatic generated Alarm - Do NOT answer!" & Chr(13) & Chr(10) & "Message: " & RecLastMaster.Text & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Last Error: " & LastError & Chr(13) & Chr(10) & "FAIL: " & FAIL
                 Try
-                    mail.Send(mail2)
+                    mail.Send(mailMsg)
                 Finally
-                    mail2.Dispose()
+                    mailMsg.Dispose()
                     mail.Dispose()
                 End Try
             End If

@@ -14,11 +14,11 @@ Partial Public Class Konfig
         Dim objXMLDocument As System.Xml.XmlReader
         Dim objListItem As ListViewItem
         Dim myString() As String
-        Dim mylen As Integer
+        Dim readIndex As Integer
         Dim UserArray() As String
-        Dim Ux As Integer
-        Dim Ux2 As Integer
-        Dim MsgStr As String
+        Dim writeIndex As Integer
+        Dim i As Integer
+        Dim UserList As String
 
         Try
             Slaveladen()
@@ -558,34 +558,34 @@ Partial Public Class Konfig
             Form1.TANlen = Len(TANtext.Text)
 
             'Read multi user list
-            MsgStr = LTrim(RTrim(SwapUser.Text))
+            UserList = LTrim(RTrim(SwapUser.Text))
             ' The multi-user list is stored in Form1.SwapUser from index 1 up to SwapUnumber. This
             ' method never writes index 0. An empty list leaves SwapUnumber at 0.
             Form1.SwapUnumber = 0
-            If MsgStr = "" Then GoTo skippy
-            If InStr(MsgStr, ",") > 0 Then
+            If UserList = "" Then GoTo skippy
+            If InStr(UserList, ",") > 0 Then
 
                 ' The split entries are compacted in place. This is sound because the write index
-                ' Ux never passes the read index mylen. Only entries that are exactly empty are
+                ' writeIndex never passes the read index readIndex. Only entries that are exactly empty are
                 ' dropped, and the survivors are trimmed afterwards. For example, "anna,,bob,
                 ' carl" gives three users: "anna", "bob" and "carl". An entry made only of spaces
                 ' is kept and becomes an empty name.
                 Try
-                    UserArray = Split(MsgStr, ",")
-                    Ux = -1
-                    For mylen = 0 To UserArray.Length - 1 Step 1
-                        If UserArray(mylen) <> "" Then
-                            Ux = Ux + 1
-                            UserArray(Ux) = LTrim(RTrim(UserArray(mylen)))
+                    UserArray = Split(UserList, ",")
+                    writeIndex = -1
+                    For readIndex = 0 To UserArray.Length - 1 Step 1
+                        If UserArray(readIndex) <> "" Then
+                            writeIndex = writeIndex + 1
+                            UserArray(writeIndex) = LTrim(RTrim(UserArray(readIndex)))
                         End If
                     Next
 
-                    Form1.SwapUnumber = Ux + 1
+                    Form1.SwapUnumber = writeIndex + 1
                     ' Entries beyond the 50th are dropped. For example, 60 names give SwapUnumber
                     ' 50 and keep the first 50 in file order.
                     If Form1.SwapUnumber > 50 Then Form1.SwapUnumber = 50
-                    For Ux2 = 1 To Form1.SwapUnumber Step 1
-                        Form1.SwapUser(Ux2) = UserArray(Ux2 - 1)
+                    For i = 1 To Form1.SwapUnumber Step 1
+                        Form1.SwapUser(i) = UserArray(i - 1)
                     Next
 
                 Catch ex As Exception
@@ -594,7 +594,7 @@ Partial Public Class Konfig
             Else
                 ' Text without a comma is taken as one user, already trimmed.
                 Form1.SwapUnumber = 1
-                Form1.SwapUser(1) = MsgStr
+                Form1.SwapUser(1) = UserList
             End If
 skippy:
 

@@ -16,7 +16,7 @@ Partial Public Class Konfig
 
         ' This procedure saves in XML File "iRecorder_Setup.XML"
         Dim geschrieben As Integer
-        Dim Xreader As XmlTextWriter
+        Dim Xwriter As XmlTextWriter
 
         Try
 
@@ -36,10 +36,10 @@ Partial Public Class Konfig
             Form1.Meldung("save setup", False, False)
             ' UnicodeEncoding is UTF-16, so the file is written as UTF-16 and the XML declaration
             ' says utf-16. Whatever reads the file has to accept that encoding.
-            Dim UTF8 As New System.Text.UnicodeEncoding()
+            Dim UTF16 As New System.Text.UnicodeEncoding()
             ' Opening the writer on a path creates the file or overwrites an existing setup file.
-            Xreader = New XmlTextWriter(Form1.Pfad + "iRecorder_Setup.xml", UTF8)
-            With Xreader
+            Xwriter = New XmlTextWriter(Form1.Pfad + "iRecorder_Setup.xml", UTF16)
+            With Xwriter
                 .Formatting = Formatting.Indented
                 .Indentation = 4
                 .WriteStartDocument()

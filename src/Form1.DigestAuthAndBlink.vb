@@ -221,8 +221,7 @@ Partial Public Class Form1
                         If redirectUrl <> "" Then
                             If InStr(redirectUrl, "://") > 0 Then myRoot = ""
                             If DelStr = True Then WarteCF()
-                            Dim Text As String = GrabResponse(redirectUrl, myRoot, DelStr, Reporting, Guser, Gpass, False, "")
-                            Return Text
+                            Return GrabResponse(redirectUrl, myRoot, DelStr, Reporting, Guser, Gpass, False, "")
                         Else
                             My.Forms.Form1.Meldung("Error in Grabresponse " & we.Message, True, False)
                             Throw
@@ -317,7 +316,7 @@ Partial Public Class Form1
 
                         ' PCAPfiles needs at least two elements: name, then arrival time as text.
                         PCAPfiles(0) = pcapname
-                        PCAPfiles(1) = CDate(Date.Now)
+                        PCAPfiles(1) = Date.Now
                         itm = New ListViewItem(PCAPfiles)
                         ListView1.Items.Add(itm)
 
@@ -513,28 +512,23 @@ Partial Public Class Form1
 
     ' Code to detect the current change of RecCNT.Text
     Private Sub RecCNT_TextChanged(sender As Object, e As EventArgs) Handles RecCNT.TextChanged
-        Dim wrec As String = RecorderStatus()
-        SendToAllClients(wrec)
+        SendToAllClients(RecorderStatus())
     End Sub
 
     Private Sub FileDetect_TextChanged(sender As Object, e As EventArgs) Handles FileDetect.TextChanged
-        Dim wrec As String = RecorderStatus()
-        SendToAllClients(wrec)
+        SendToAllClients(RecorderStatus())
     End Sub
 
     Private Sub TotRec_TextChanged(sender As Object, e As EventArgs) Handles TotRec.TextChanged
-        Dim wrec As String = RecorderStatus()
-        SendToAllClients(wrec)
+        SendToAllClients(RecorderStatus())
     End Sub
 
     Private Sub AccCNT_TextChanged(sender As Object, e As EventArgs) Handles AccCNT.TextChanged
-        Dim wrec As String = RecorderStatus()
-        SendToAllClients(wrec)
+        SendToAllClients(RecorderStatus())
     End Sub
 
     Private Sub MyprogrB_VisibleChanged(sender As Object, e As EventArgs) Handles MyprogrB.VisibleChanged
-        Dim wrec As String = RecorderStatus()
-        SendToAllClients(wrec)
+        SendToAllClients(RecorderStatus())
     End Sub
     ''' <summary>
     ''' Blocks further searches through DateiSucheSperren while it runs and clears it on every exit

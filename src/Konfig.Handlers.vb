@@ -424,7 +424,6 @@ Partial Public Class Konfig
                 SlaveView.Items(antwort).SubItems(11).Text = ""
             Else
                 Dim neu(11) As String ' Array
-                Dim item1 As ListViewItem
 
                 neu(0) = Sname.Text
                 neu(1) = Sipadd.Text
@@ -439,8 +438,7 @@ Partial Public Class Konfig
                 neu(10) = ""
                 neu(11) = ""
 
-                item1 = New ListViewItem(neu)
-                SlaveView.Items.Add(item1)
+                SlaveView.Items.Add(New ListViewItem(neu))
                 ' The Tag can only be set once the row exists, so it is set on the last item right
                 ' after adding.
                 SlaveView.Items(SlaveView.Items.Count - 1).SubItems(3).Tag = SPW.Text

@@ -9,19 +9,19 @@ Partial Public Class Form1
 	Inherits System.Windows.Forms.Form
 
 	''' <summary>
-	''' Turns the pcap at MyTmpDir into the final audio file, encrypts it if needed and moves it
+	''' Turns the pcap at PcapPath into the final audio file, encrypts it if needed and moves it
 	''' into StoreRoot's monthly folder. It then records the file details, deletes the pcap,
 	''' backs up the file and marks the recording. Errors are caught and reported through
 	''' Meldung.
 	''' </summary>
-	Public Sub Konvert(ByVal MyTmpDir As String)
+	Public Sub Konvert(ByVal PcapPath As String)
 		Dim Entschl As String
 
 		Dim TResultFile As String
 
 		Dim proc As New Process
-		Dim i As String = "pcap2wav.exe"
-		Dim MyConvertFile, MyMonoFile, Mystr2 As String
+		Dim ToolExe As String = "pcap2wav.exe"
+		Dim MyConvertFile, MyMonoFile, PathStem As String
 		Dim myExt As Integer
 		Dim seg, seg1 As FileInfo
 		Dim myL, mymem As Long
@@ -29,29 +29,29 @@ Partial Public Class Form1
 		' result has been stored.
 		If Konfig.KeepPCAP.Checked Then
 			Try
-				myExt = InStr(MyTmpDir, ".pcap")
+				myExt = InStr(PcapPath, ".pcap")
 
 				' Length myExt - 1 drops the dot, so "call.pcap" is copied to "call.DBG.pcap".
 				' Without ".pcap" in the path, Mid gets -1 and throws, and the error is caught
 				' here.
-				My.Computer.FileSystem.CopyFile(MyTmpDir, Mid(MyTmpDir, 1, myExt - 1) + ".DBG.pcap")
+				My.Computer.FileSystem.CopyFile(PcapPath, Mid(PcapPath, 1, myExt - 1) + ".DBG.pcap")
 			Catch myEx As Exception
 				Meldung("Error " + Err.Number.ToString + " in DBG pcap filecopy", True, True)
 			End Try
 		End If
 		Try
-			TResultFile = MyTmpDir
+			TResultFile = PcapPath
 			myExt = InStr(TResultFile, ".pcap")
 
-			Mystr2 = ""
+			PathStem = ""
 
 			Entschl = ""
 			If myExt > 0 Then
 				Entschl = "wav"
 				' Keeps the path up to and including the dot before "pcap", so
-				' "C:\r\call.pcap" gives "C:\r\call.". Every later name is built as Mystr2
+				' "C:\r\call.pcap" gives "C:\r\call.". Every later name is built as PathStem
 				' plus an ending ("call.wav", "call.1.wav", "call.mp3").
-				Mystr2 = Mid(TResultFile, 1, myExt)
+				PathStem = Mid(TResultFile, 1, myExt)
 
 			End If
 
@@ -66,15 +66,15 @@ Partial Public Class Form1
 			End If
 
 			If NativePCAP = False Then
-				If IstClear(MyTmpDir) = False Then
+				If IstClear(PcapPath) = False Then
 					If Audioentschl(TResultFile) = True Then AESflag = True Else AESflag = False
 				Else
 					AESflag = False
 				End If
-				Meldung("Converting " + MyTmpDir, False, False)
+				Meldung("Converting " + PcapPath, False, False)
 				Try
 					MyprogrB.Value = 0
-					proc.StartInfo.FileName = i
+					proc.StartInfo.FileName = ToolExe
 					proc.StartInfo.Arguments = """" & TResultFile & """" 'Inverted commas because path may contains spaces (Danger)
 					proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 					Try
@@ -85,9 +85,9 @@ Partial Public Class Form1
 						Meldung("Error in getting File info on local drive " & Err.Number, False, False)
 					End Try
 					proc.Start()
-					Dim TTTO As Integer = 0
+					Dim StallCount As Integer = 0
 					Dim myl1 As Long = 0
-					' Watchdog: TTTO resets whenever the WAV grows and counts polls where it
+					' Watchdog: StallCount resets whenever the WAV grows and counts polls where it
 					' did not. While the WAV is still zero bytes each poll adds 501, so an
 					' empty output is killed after 64 polls and a stalled non-empty one after
 					' 32001.
@@ -96,13 +96,13 @@ Partial Public Class Form1
 							If My.Computer.FileSystem.FileExists(MyMonoFile) = True Then
 								seg1 = My.Computer.FileSystem.GetFileInfo(MyMonoFile)
 								If seg1.Length <> myl1 Then
-									TTTO = 0
+									StallCount = 0
 								Else
-									TTTO += 1
+									StallCount += 1
 
-									If myl1 = 0 Then TTTO += 500
+									If myl1 = 0 Then StallCount += 500
 
-									If TTTO > 32000 Then
+									If StallCount > 32000 Then
 										Meldung("Pcap2Wave timeout with file " & MyMonoFile, False, False)
 										' A killed process ends with a nonzero exit code, so
 										' the ExitCode check below reports the conversion as
@@ -145,11 +145,11 @@ Partial Public Class Form1
 					If SoxFlag Then
 
 						LabConv.Text = "Conv. Step2"
-						i = "sox.exe"
+						ToolExe = "sox.exe"
 						Try
 							MyprogrB.Value = 0
-							proc.StartInfo.FileName = i
-							proc.StartInfo.Arguments = "-t wav """ & MyMonoFile & """ -t wav -s -c 2 -r 8000 """ & Mystr2 & "1.wav"""
+							proc.StartInfo.FileName = ToolExe
+							proc.StartInfo.Arguments = "-t wav """ & MyMonoFile & """ -t wav -s -c 2 -r 8000 """ & PathStem & "1.wav"""
 							proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 							Try
 								If My.Computer.FileSystem.FileExists(MyMonoFile) = True Then
@@ -162,8 +162,8 @@ Partial Public Class Form1
 							proc.Start()
 							Do
 								Try
-									If My.Computer.FileSystem.FileExists(Mystr2 & "1.wav") = True Then
-										seg1 = My.Computer.FileSystem.GetFileInfo(Mystr2 & "1.wav")
+									If My.Computer.FileSystem.FileExists(PathStem & "1.wav") = True Then
+										seg1 = My.Computer.FileSystem.GetFileInfo(PathStem & "1.wav")
 										' Going from one to two channels doubles the data, so
 										' half the output size is compared with the mono
 										' input.
@@ -192,17 +192,17 @@ Partial Public Class Form1
 								' converting to Left monoaural file
 
 								MyprogrB.Value = 0
-								proc.StartInfo.FileName = i
+								proc.StartInfo.FileName = ToolExe
 								' remix 2 keeps the second channel, remix 1 the first.
 								If Konfig.RBRight.Checked Then
-									proc.StartInfo.Arguments = """" & Mystr2 & "1.wav"" """ & Mystr2 & "2.wav"" remix 2"
+									proc.StartInfo.Arguments = """" & PathStem & "1.wav"" """ & PathStem & "2.wav"" remix 2"
 								Else
-									proc.StartInfo.Arguments = """" & Mystr2 & "1.wav"" """ & Mystr2 & "2.wav"" remix 1"
+									proc.StartInfo.Arguments = """" & PathStem & "1.wav"" """ & PathStem & "2.wav"" remix 1"
 								End If
 								proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 								Try
-									If My.Computer.FileSystem.FileExists(Mystr2 & "1.wav") = True Then
-										seg = My.Computer.FileSystem.GetFileInfo(Mystr2 & "1.wav")
+									If My.Computer.FileSystem.FileExists(PathStem & "1.wav") = True Then
+										seg = My.Computer.FileSystem.GetFileInfo(PathStem & "1.wav")
 										myL = seg.Length
 									End If
 								Catch myEx As Exception
@@ -211,8 +211,8 @@ Partial Public Class Form1
 								proc.Start()
 								Do
 									Try
-										If My.Computer.FileSystem.FileExists(Mystr2 & "2.wav") = True Then
-											seg1 = My.Computer.FileSystem.GetFileInfo(Mystr2 & "2.wav")
+										If My.Computer.FileSystem.FileExists(PathStem & "2.wav") = True Then
+											seg1 = My.Computer.FileSystem.GetFileInfo(PathStem & "2.wav")
 											mymem = seg1.Length / 2
 											If myL > 0 Then
 												If (mymem / myL) <= 1 Then
@@ -228,10 +228,10 @@ Partial Public Class Form1
 								Loop Until proc.HasExited
 								MyprogrB.Value = 100
 								Try
-									If My.Computer.FileSystem.FileExists(Mystr2 & "2.wav") = True Then
-										My.Computer.FileSystem.DeleteFile(Mystr2 & "1.wav")
+									If My.Computer.FileSystem.FileExists(PathStem & "2.wav") = True Then
+										My.Computer.FileSystem.DeleteFile(PathStem & "1.wav")
 
-										Dim X As String = Mystr2 & "1.wav"
+										Dim X As String = PathStem & "1.wav"
 										Do
 											' Drops leading characters until no backslash
 											' remains, leaving only the file name, because
@@ -241,7 +241,7 @@ Partial Public Class Form1
 										Loop Until InStr(X, "\") = 0
 										' The channel result replaces "1.wav" so the MP3 step
 										' always reads the same name.
-										My.Computer.FileSystem.RenameFile(Mystr2 & "2.wav", X)
+										My.Computer.FileSystem.RenameFile(PathStem & "2.wav", X)
 									End If
 								Catch myEx As Exception
 									Meldung("Error " + Err.Number.ToString + " in renaming file just left channel", True, False)
@@ -250,12 +250,12 @@ Partial Public Class Form1
 							ElseIf Konfig.ConvMono.Checked Then
 								'Converting Mono
 								MyprogrB.Value = 0
-								proc.StartInfo.FileName = i
-								proc.StartInfo.Arguments = """" & Mystr2 & "1.wav"" """ & Mystr2 & "2.wav"" channels 1"
+								proc.StartInfo.FileName = ToolExe
+								proc.StartInfo.Arguments = """" & PathStem & "1.wav"" """ & PathStem & "2.wav"" channels 1"
 								proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 								Try
-									If My.Computer.FileSystem.FileExists(Mystr2 & "1.wav") = True Then
-										seg = My.Computer.FileSystem.GetFileInfo(Mystr2 & "1.wav")
+									If My.Computer.FileSystem.FileExists(PathStem & "1.wav") = True Then
+										seg = My.Computer.FileSystem.GetFileInfo(PathStem & "1.wav")
 										myL = seg.Length
 									End If
 								Catch myEx As Exception
@@ -264,8 +264,8 @@ Partial Public Class Form1
 								proc.Start()
 								Do
 									Try
-										If My.Computer.FileSystem.FileExists(Mystr2 & "2.wav") = True Then
-											seg1 = My.Computer.FileSystem.GetFileInfo(Mystr2 & "2.wav")
+										If My.Computer.FileSystem.FileExists(PathStem & "2.wav") = True Then
+											seg1 = My.Computer.FileSystem.GetFileInfo(PathStem & "2.wav")
 											mymem = seg1.Length / 2
 											If myL > 0 Then
 												If (mymem / myL) <= 1 Then
@@ -281,14 +281,14 @@ Partial Public Class Form1
 								Loop Until proc.HasExited
 								MyprogrB.Value = 100
 								Try
-									If My.Computer.FileSystem.FileExists(Mystr2 & "2.wav") = True Then
-										My.Computer.FileSystem.DeleteFile(Mystr2 & "1.wav")
+									If My.Computer.FileSystem.FileExists(PathStem & "2.wav") = True Then
+										My.Computer.FileSystem.DeleteFile(PathStem & "1.wav")
 
-										Dim X As String = Mystr2 & "1.wav"
+										Dim X As String = PathStem & "1.wav"
 										Do
 											X = Mid(X, 2, 170)
 										Loop Until InStr(X, "\") = 0
-										My.Computer.FileSystem.RenameFile(Mystr2 & "2.wav", X)
+										My.Computer.FileSystem.RenameFile(PathStem & "2.wav", X)
 									End If
 								Catch myEx As Exception
 									Meldung("Error " + Err.Number.ToString + " in renaming mono file", True, False)
@@ -304,15 +304,15 @@ Partial Public Class Form1
 						If proc.ExitCode = 0 And Konfig.CTmp3.Checked Then
 
 							LabConv.Text = "Conv. Step3"
-							i = "lame.exe"
+							ToolExe = "lame.exe"
 							Try
 								MyprogrB.Value = 0
-								proc.StartInfo.FileName = i
-								proc.StartInfo.Arguments = """" & Mystr2 & "1.wav"" """ & Mystr2 & "1.mp3"""
+								proc.StartInfo.FileName = ToolExe
+								proc.StartInfo.Arguments = """" & PathStem & "1.wav"" """ & PathStem & "1.mp3"""
 								proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 								Try
-									If My.Computer.FileSystem.FileExists(Mystr2 & "1.wav") = True Then
-										seg = My.Computer.FileSystem.GetFileInfo(Mystr2 & "1.wav")
+									If My.Computer.FileSystem.FileExists(PathStem & "1.wav") = True Then
+										seg = My.Computer.FileSystem.GetFileInfo(PathStem & "1.wav")
 										myL = seg.Length
 									End If
 								Catch myEx As Exception
@@ -321,8 +321,8 @@ Partial Public Class Form1
 								proc.Start()
 								Do
 									Try
-										If My.Computer.FileSystem.FileExists(Mystr2 & "1.mp3") = True Then
-											seg1 = My.Computer.FileSystem.GetFileInfo(Mystr2 & "1.mp3")
+										If My.Computer.FileSystem.FileExists(PathStem & "1.mp3") = True Then
+											seg1 = My.Computer.FileSystem.GetFileInfo(PathStem & "1.mp3")
 											' Assumes the MP3 is about a tenth of the WAV: an
 											' 8,000-byte MP3 from an 80,000-byte WAV shows 100%.
 											mymem = seg1.Length * 10
@@ -342,24 +342,24 @@ Partial Public Class Form1
 
 								If proc.ExitCode = 0 Then
 									Try
-										If My.Computer.FileSystem.FileExists(Mystr2 & "1.wav") = True Then
-											My.Computer.FileSystem.DeleteFile(Mystr2 & "1.wav")
+										If My.Computer.FileSystem.FileExists(PathStem & "1.wav") = True Then
+											My.Computer.FileSystem.DeleteFile(PathStem & "1.wav")
 										End If
 
 										' Entschl becomes "mp3" only when the MP3 exists and
 										' the WAV was deleted. Otherwise the WAV stays the
 										' file that is moved and marked.
-										If My.Computer.FileSystem.FileExists(Mystr2 & "1.mp3") = True AndAlso My.Computer.FileSystem.FileExists(Mystr2 & "wav") = True Then
-											My.Computer.FileSystem.DeleteFile(Mystr2 & "wav")
+										If My.Computer.FileSystem.FileExists(PathStem & "1.mp3") = True AndAlso My.Computer.FileSystem.FileExists(PathStem & "wav") = True Then
+											My.Computer.FileSystem.DeleteFile(PathStem & "wav")
 
 											Try
-												Dim X As String = Mystr2
+												Dim X As String = PathStem
 												Do
 													X = Mid(X, 2, 170)
 												Loop Until InStr(X, "\") = 0
-												My.Computer.FileSystem.RenameFile(Mystr2 & "1.mp3", X & "mp3")
+												My.Computer.FileSystem.RenameFile(PathStem & "1.mp3", X & "mp3")
 											Catch myEx As Exception
-												Meldung("Error " + Err.Number.ToString + " in renaming mp3file, File:" + Mystr2, True, False)
+												Meldung("Error " + Err.Number.ToString + " in renaming mp3file, File:" + PathStem, True, False)
 											End Try
 											Entschl = "mp3"
 										End If
@@ -376,7 +376,7 @@ Partial Public Class Form1
 					End If
 				Else
 
-					Meldung("Error in converting File " + MyTmpDir, True, True)
+					Meldung("Error in converting File " + PcapPath, True, True)
 					' The pcap is kept where it is: nothing is moved, stored or deleted.
 					proc.Dispose()
 					Exit Sub
@@ -395,7 +395,7 @@ Partial Public Class Form1
 			If Konfig.EnFile.Checked Or AESflag Then
 				Try
 					LabConv.Text = "encoding..."
-					AudioVerschl(Mystr2, Entschl)
+					AudioVerschl(PathStem, Entschl)
 				Catch myEx As Exception
 					Meldung("Error " + Err.Number.ToString + " in calling encription, File:" + MyMonoFile, True, False)
 				End Try
@@ -414,10 +414,10 @@ Partial Public Class Form1
 						' Skips StoreRoot plus four further characters of the working path and
 						' places the rest under the monthly folder. The moved file and the
 						' backup use the same offset, so all three names stay in step.
-						Dim sectp As String = (StoreRoot + ActPath + Mid(Mystr2, Len(StoreRoot) + 5, 255))
+						Dim sectp As String = (StoreRoot + ActPath + Mid(PathStem, Len(StoreRoot) + 5, 255))
 						Dim sttp As Integer = Len(sectp)
 						If sttp > 0 Then
-							' Removes the trailing dot of Mystr2, so "call." becomes
+							' Removes the trailing dot of PathStem, so "call." becomes
 							' "call_clearXML.xml".
 							sectp = Mid(sectp, 1, sttp - 1)
 							sectp = sectp & "_clearXML.xml"
@@ -432,25 +432,25 @@ Partial Public Class Form1
 						Meldung("Error " + Err.Number.ToString + " in XML clear copy", True, False)
 					End Try
 				End If
-				Dim porcf As String = ""
+				Dim FinalFile As String = ""
 				If Not FileConvert Then
 					Try
-						porcf = (StoreRoot + ActPath + Mid(Mystr2 + Entschl, Len(StoreRoot) + 5, 255))
-						If PainChek Then Meldung("Move file from " & Mystr2 & Entschl & " to " & porcf, False, False)
-						My.Computer.FileSystem.MoveFile(Mystr2 & Entschl, porcf, True)
+						FinalFile = (StoreRoot + ActPath + Mid(PathStem + Entschl, Len(StoreRoot) + 5, 255))
+						If PainChek Then Meldung("Move file from " & PathStem & Entschl & " to " & FinalFile, False, False)
+						My.Computer.FileSystem.MoveFile(PathStem & Entschl, FinalFile, True)
 					Catch myEx As Exception
 						Meldung("Error " + Err.Number.ToString + " in moveFile1, File:" + MyMonoFile, True, False)
 					End Try
 				Else
 					' With FileConvert the result stays in the working folder and no backup is
 					' made.
-					porcf = Mystr2 & Entschl
+					FinalFile = PathStem & Entschl
 				End If
 				Try
 					If FileConvert = False Then
-						seg = My.Computer.FileSystem.GetFileInfo(porcf)
+						seg = My.Computer.FileSystem.GetFileInfo(FinalFile)
 					Else
-						seg = My.Computer.FileSystem.GetFileInfo(Mystr2 & Entschl)
+						seg = My.Computer.FileSystem.GetFileInfo(PathStem & Entschl)
 					End If
 					SecFN = seg.Name
 					SecFL = seg.Length
@@ -462,18 +462,18 @@ Partial Public Class Form1
 				End Try
 				If NativePCAP = False Then
 					Try
-						If PainChek Then Meldung("Delete PCAP File: " + Mystr2 & "pcap", False, False)
+						If PainChek Then Meldung("Delete PCAP File: " + PathStem & "pcap", False, False)
 						' The pcap is deleted only after the result was moved and its details
 						' read.
-						My.Computer.FileSystem.DeleteFile(Mystr2 & "pcap")
+						My.Computer.FileSystem.DeleteFile(PathStem & "pcap")
 					Catch myEx As Exception
-						Meldung("Error " + Err.Number.ToString + " in DeleteFile1, File:" + Mystr2 + "pcap", True, False)
+						Meldung("Error " + Err.Number.ToString + " in DeleteFile1, File:" + PathStem + "pcap", True, False)
 					End Try
 				End If
 				'backup
 				If Not FileConvert Then
 					If Konfig.CDRStorepath.Text <> "" Then
-						Call DoBackup(StoreRoot + ActPath + Mid(Mystr2 & Entschl, Len(StoreRoot) + 5, 255), Mid(Mystr2 & Entschl, Len(StoreRoot) + 5, 255))
+						Call DoBackup(StoreRoot + ActPath + Mid(PathStem & Entschl, Len(StoreRoot) + 5, 255), Mid(PathStem & Entschl, Len(StoreRoot) + 5, 255))
 					End If
 				End If
 				' Val of non-numeric text is 0. The counter is padded to seven digits.
@@ -498,7 +498,7 @@ Partial Public Class Form1
 			' On error 5 with the tool missing from the working directory, the method exits
 			' with its own message. Otherwise the general error below is reported.
 			If Err.Number = 5 Then
-				If My.Computer.FileSystem.FileExists(i) Then
+				If My.Computer.FileSystem.FileExists(ToolExe) Then
 					'All is well
 				Else
 					Meldung("pcap2wav.exe not found!", True, True)
@@ -509,12 +509,12 @@ Partial Public Class Form1
 		End Try
 	End Sub
 
-	Sub ReportingSync(ByVal Wux As String)
+	Sub ReportingSync(ByVal RecFile As String)
 
 		Try
 			If Konfig.NoSynch.Checked Then Exit Sub
 			Dim myi As Integer = 1
-			Dim myS As String = Wux
+			Dim myS As String = RecFile
 			Do
 				' Leaves the text after the last underscore. A name without an underscore
 				' still loses its first character, because the loop body runs once before the
@@ -536,7 +536,7 @@ Partial Public Class Form1
 				' the measurement.
 				If Val(DateAndTime.Timer) - Val(I1) < 0 Then I1 = DateAndTime.Timer
 			Loop Until RepRekur = False
-			ReportingT(myS & "&path=" & Wux)
+			ReportingT(myS & "&path=" & RecFile)
 		Catch myEx As Exception
 			Meldung("Error in sincronize reporting", True, False)
 		End Try

@@ -12,9 +12,9 @@ Partial Public Class Form1
     ''' With TCRec set, a repeated call to the same line may be held back or deleted instead.
     ''' </summary>
     Public Sub DateiSpeichern(ByVal mysearch As String)
-        Dim Jfile, Flocal, Farray, FTAN, fyear, fmonth, fday, myRetVal, mytest, myCDR, myRtat, FileC As String
-        Dim Rin, Rex As Boolean
-        Dim Zed, fi, u As Integer
+        Dim Jfile, Flocal, Fbase, Ftarget, fyear, fmonth, fday, DatePrefix, mytest, myCDR, myRtat, FileC As String
+        Dim SaveIt, Rex As Boolean
+        Dim TcaRow, fi, u As Integer
         If DeleteRecords Then
             ' When DoNotSave answers True, nothing is copied and the TCA table is not touched
             ' either.
@@ -29,9 +29,9 @@ Partial Public Class Form1
         If PainChek Then
             Meldung(" PCAP(0)= " & PCAPfiles(0) & " PCAP(1)= " & PCAPfiles(1) & " PCAP(3)= " & PCAPfiles(3) & " PCAP(4)= " & PCAPfiles(4) & " PCAP(5)= " & PCAPfiles(5) & " PCAP(6)= " & PCAPfiles(6), False, False)
         End If
-        Rin = True
+        SaveIt = True
         CDRrec = ""
-        myRetVal = ""
+        DatePrefix = ""
         ' Rdata(1, 8) is read as DD?MM?YYYY: characters 1-2 give the day, 4-5 the month and 7-10
         ' the year, giving "YYYY_MM_DD". If any part comes out empty, PCAPfiles(5) keeps its old
         ' value.
@@ -40,10 +40,10 @@ Partial Public Class Form1
         fday = Mid(Rdata(1, 8), 1, 2)
         If fyear <> "" And fmonth <> "" And fday <> "" Then PCAPfiles(5) = fyear & "_" & fmonth & "_" & fday
 
-        myRetVal = PCAPfiles(5)
+        DatePrefix = PCAPfiles(5)
         ' The first four characters of PCAPfiles(1) are read as HHMM, so "1435..." gives "14:35".
         OrgDate = Mid(PCAPfiles(1), 1, 2) & ":" & Mid(PCAPfiles(1), 3, 2)
-        myRetVal += "_" & PCAPfiles(1)
+        DatePrefix += "_" & PCAPfiles(1)
         myCDR = PCAPfiles(0)
         mytest = ""
         fi = 0
@@ -70,12 +70,12 @@ Partial Public Class Form1
 
         End Try
         ' CDRrec is both the final file name in REC\ and the key that TCA column 3 is matched on.
-        CDRrec = myRetVal & "_" + Cdata(1) + "." + Cdata(5) + "." + Cdata(3) + "_" + Cdata(6) + "_" + myCDR
+        CDRrec = DatePrefix & "_" + Cdata(1) + "." + Cdata(5) + "." + Cdata(3) + "_" + Cdata(6) + "_" + myCDR
         If TCRec Then ' Handle second call recognition
-            Rin = False
+            SaveIt = False
             'user has TCR
             Try
-                ' This is the XML file's own number: the capture is deleted and Rin stays False,
+                ' This is the XML file's own number: the capture is deleted and SaveIt stays False,
                 ' so nothing is saved.
                 If Cdata(3) = XMLNumber Then ' in FULLDUPLEX Case then XMLNumber is always Cdata(3)
                     Try
@@ -86,7 +86,7 @@ Partial Public Class Form1
                     End Try
                 Else
                     ' Recorded User - search for known second call or new call ?"
-                    CDRrec = myRetVal & "_" + Cdata(1) + "." + Cdata(5) + "." + Cdata(3) + "_" + Cdata(6) + "_" + myCDR
+                    CDRrec = DatePrefix & "_" + Cdata(1) + "." + Cdata(5) + "." + Cdata(3) + "_" + Cdata(6) + "_" + myCDR
                     Rex = True
                     ' TCA(0, 0) holds the highest used row. Val of an empty text is 0, so rows 1
                     ' to count+1 are scanned, and the count is reset to 0 when none of them is
@@ -100,13 +100,13 @@ Partial Public Class Form1
                     End If
                     fi = Val(TCA(0, 0)) + 1
                     Rex = True
-                    ' Zed ends on the matching row, or else on the last empty row seen in the
+                    ' TcaRow ends on the matching row, or else on the last empty row seen in the
                     ' range.
                     For u = 1 To fi 'Look for TCR recording
-                        If TCA(u, 0) = "" Then Zed = u
+                        If TCA(u, 0) = "" Then TcaRow = u
                         If TCA(u, 3) = CDRrec Then
                             Rex = False
-                            Zed = u
+                            TcaRow = u
                             Exit For
                         End If
                     Next
@@ -114,11 +114,11 @@ Partial Public Class Form1
                         ' 2nd call recogntion case. X calls to Recorded X line. Every time overwrite 2ND recording file until recorded user set on hook
                         ' => store 2ND file local, xml file has to be suspended until on hook recognized and then renamed
                         ' Problem: "if user never set on hook, after time delta (here => 30min) the file is not be stored in CDR (required) and REC store dir (not necessary)
-                        If DeltaMinuten(Val(TCA(Zed, 2))) = True Then
-                            TCA(Zed, 0) = ""
-                            TCA(Zed, 1) = ""
-                            TCA(Zed, 2) = ""
-                            TCA(Zed, 3) = ""
+                        If DeltaMinuten(Val(TCA(TcaRow, 2))) = True Then
+                            TCA(TcaRow, 0) = ""
+                            TCA(TcaRow, 1) = ""
+                            TCA(TcaRow, 2) = ""
+                            TCA(TcaRow, 3) = ""
                             Try
                                 Meldung("Delete File " & PCAPfiles(3) & " TCA to olt ", True, False)
                                 DateiLoeschen(PCAPfiles(3))
@@ -130,11 +130,11 @@ Partial Public Class Form1
                             ' True. If it does not, the row stays and nothing is stored on this
                             ' pass.
                             If httpTCDateiLesen() = True Then
-                                TCA(Zed, 0) = ""
-                                TCA(Zed, 1) = ""
-                                TCA(Zed, 2) = ""
-                                TCA(Zed, 3) = ""
-                                Rin = True ' Overwrite second file
+                                TCA(TcaRow, 0) = ""
+                                TCA(TcaRow, 1) = ""
+                                TCA(TcaRow, 2) = ""
+                                TCA(TcaRow, 3) = ""
+                                SaveIt = True ' Overwrite second file
                                 TCANowDel = True
                             End If
                         End If
@@ -142,20 +142,20 @@ Partial Public Class Form1
 
                         ' The columns are 0 = Cdata(1), 1 = Cdata(3), 2 = the minute of the hour
                         ' (0-59) when the call was first seen, and 3 = CDRrec.
-                        TCA(Zed, 0) = Cdata(1)
-                        TCA(Zed, 1) = Cdata(3)
-                        TCA(Zed, 3) = CDRrec
-                        TCA(Zed, 2) = Now.Minute.ToString
-                        TCA(0, 0) = Zed.ToString
+                        TCA(TcaRow, 0) = Cdata(1)
+                        TCA(TcaRow, 1) = Cdata(3)
+                        TCA(TcaRow, 3) = CDRrec
+                        TCA(TcaRow, 2) = Now.Minute.ToString
+                        TCA(0, 0) = TcaRow.ToString
                         If httpTCDateiLesen() = True Then
-                            Rin = True
+                            SaveIt = True
                             TCANowDel = True
                         End If
 
                     End If
                 End If
             Catch ee As Exception
-                ' Any failure in the table handling leaves Rin False, so nothing is saved. Error
+                ' Any failure in the table handling leaves SaveIt False, so nothing is saved. Error
                 ' 91 means an object such as TCA was not set.
                 savenotOK = True
                 If Err.Number = 91 Then
@@ -167,7 +167,7 @@ Partial Public Class Form1
 
             End Try
         End If
-        If Rin Then
+        If SaveIt Then
             ' change all file names here - old to new
             Flocal = ""
             Try
@@ -209,15 +209,15 @@ Partial Public Class Form1
                 Else
                     Meldung("Try to rename", False, False)
                 End If
-                FTAN = StoreRoot & "REC\" & CDRrec
+                Ftarget = StoreRoot & "REC\" & CDRrec
                 ' RenameFile raises when the target name already exists, so a leftover file from
                 ' an earlier run is removed first.
-                If My.Computer.FileSystem.FileExists(FTAN) Then
-                    Meldung("TMP File exist - delete " & FTAN, False, False)
+                If My.Computer.FileSystem.FileExists(Ftarget) Then
+                    Meldung("TMP File exist - delete " & Ftarget, False, False)
                     Try
-                        My.Computer.FileSystem.DeleteFile(FTAN)
+                        My.Computer.FileSystem.DeleteFile(Ftarget)
                     Catch ex As Exception
-                        Meldung("Error in TTMP File delete " & FTAN & Err.Number.ToString, False, False)
+                        Meldung("Error in TTMP File delete " & Ftarget & Err.Number.ToString, False, False)
                     End Try
                 End If
                 ' Captures under 10000 bytes end the method here. The copy stays under its
@@ -281,20 +281,20 @@ Partial Public Class Form1
                 savenotOK = True
                 Meldung("Error in delete xml files", True, False)
             End Try
-            Farray = CDRrec
-            Farray = Mid(Farray, 1, InStr(Farray, ".pcap") - 1)
-            FileC = Farray
+            Fbase = CDRrec
+            Fbase = Mid(Fbase, 1, InStr(Fbase, ".pcap") - 1)
+            FileC = Fbase
             If myTAN <> "" Then
                 Try
                     ' With a TAN, the file becomes "<name>T<TAN>" plus myExtension, e.g. "abcT42"
                     ' for TAN "42". FileC follows the new name, so ReportingSync gets it.
-                    Flocal = Farray & "T" & myTAN
-                    Farray += myExtension
-                    If My.Computer.FileSystem.FileExists(StoreRoot & ActPath & Farray) Then
-                        My.Computer.FileSystem.RenameFile(StoreRoot & ActPath & Farray, Flocal & myExtension)
+                    Flocal = Fbase & "T" & myTAN
+                    Fbase += myExtension
+                    If My.Computer.FileSystem.FileExists(StoreRoot & ActPath & Fbase) Then
+                        My.Computer.FileSystem.RenameFile(StoreRoot & ActPath & Fbase, Flocal & myExtension)
                         FileC = Flocal
                     Else
-                        Meldung(StoreRoot & ActPath & Farray & " not found in TAN store ", True, False)
+                        Meldung(StoreRoot & ActPath & Fbase & " not found in TAN store ", True, False)
                     End If
                 Catch ex As Exception
                     Meldung("Event:" & Str(Err.Number) & " in TAN adding " & myTAN, True, False)
@@ -313,7 +313,7 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub IstMarkiert(ByVal Fname As String, ByVal Teiln As String)
         Dim myTCR, Myfile, temp As String
-        Dim fyear As System.IO.FileInfo
+        Dim MarkerInfo As System.IO.FileInfo
         If MarkingRecords = False Then Exit Sub
         Try
             SetupCFuser = UserBuffer.Text
@@ -332,9 +332,9 @@ Partial Public Class Form1
             Myfile = StoreRoot & "FAV\" & Fname
             myTCR = Mid(myHTMLstatus, InStr(myHTMLstatus, "TCA-" & Teiln), 32000)
             myTCR = Mid(myTCR, 1, InStr(myTCR, ".txt") + 3)
-            fyear = New System.IO.FileInfo(Myfile)
+            MarkerInfo = New System.IO.FileInfo(Myfile)
             ' The marker is written only once; an existing file is left as it is.
-            If fyear.Exists = False Then
+            If MarkerInfo.Exists = False Then
                 My.Computer.FileSystem.CreateDirectory(StoreRoot & "FAV\")
                 FileClose(99)
                 FileOpen(99, Myfile, OpenMode.Append, OpenAccess.ReadWrite)
@@ -359,9 +359,9 @@ Partial Public Class Form1
         Dim viewer As DirectoryInfo
         Dim ffi As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
         If Konfig.ResPath.Text = "" Then Exit Sub
-        Dim FLeran As FileInfo()
+        Dim PcapList As FileInfo()
         Dim myCount As Integer
-        Dim fmy As IOrderedEnumerable(Of FileInfo)
+        Dim PcapSorted As IOrderedEnumerable(Of FileInfo)
         Dim httpstore As DigestAuthFixer
         Dim FileL As String
         Dim myloops As Integer
@@ -383,13 +383,13 @@ Partial Public Class Form1
                 ' The .pcap files are listed, oldest creation time first, only when the directory
                 ' holds at least one file of any kind.
                 If ffi.Count <> 0 Then
-                    FLeran = viewer.GetFiles("*.pcap")
-                    fmy = From fi In FLeran Order By fi.CreationTime
-                    For myCount = 0 To FLeran.Count - 1
+                    PcapList = viewer.GetFiles("*.pcap")
+                    PcapSorted = From fi In PcapList Order By fi.CreationTime
+                    For myCount = 0 To PcapList.Count - 1
                         ' PCAPfiles is reused as the row buffer, which overwrites slots 0 to 5
                         ' that DateiSpeichern reads.
-                        PCAPfiles(0) = fmy(myCount).Name.ToString
-                        PCAPfiles(1) = fmy(myCount).CreationTime.ToString
+                        PCAPfiles(0) = PcapSorted(myCount).Name.ToString
+                        PCAPfiles(1) = PcapSorted(myCount).CreationTime.ToString
                         PCAPfiles(2) = ""
                         PCAPfiles(3) = ApathAufl(thedir)
                         PCAPfiles(4) = ""

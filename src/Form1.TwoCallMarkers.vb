@@ -14,7 +14,7 @@ Partial Public Class Form1
     Private Function httpTCDateiLesen()
         Dim Timerstart As Double
         Dim TimeOut As Boolean
-        Dim nib As String
+        Dim RowText As String
         Dim Zeitnib As String
         Dim Indextime As String
         Dim tcfId As String
@@ -69,10 +69,10 @@ Partial Public Class Form1
 
             Do
                 zlc = InStr(Result, "</tr>")
-                nib = Mid(Result, 6, zlc)
-                If InStr(nib, "href=") > 0 And InStr(nib, ".txt") > 0 Then
-                    teiler = InStr(nib, "href=")
-                    Dateiname = Mid(nib, teiler + 6, 32000)
+                RowText = Mid(Result, 6, zlc)
+                If InStr(RowText, "href=") > 0 And InStr(RowText, ".txt") > 0 Then
+                    teiler = InStr(RowText, "href=")
+                    Dateiname = Mid(RowText, teiler + 6, 32000)
 
 
 
@@ -121,13 +121,13 @@ Partial Public Class Form1
                                 TCF(LLc, 2) = Date.Now.Minute.ToString
                                 TCF(0, 0) = LLc.ToString
                                 If DeleteRecords Then
-                                    Uhrzeit_Erkennen(LLc, nib)
+                                    Uhrzeit_Erkennen(LLc, RowText)
                                     Result = dirmodul.GrabResponse(myCFpath + "TCR/TMP/" + Dateiname, NetzwerkPfad, True, False, REPuser, REPpass, False, "")
                                     Return True
                                 End If
                             Else
                                 If DeleteRecords Then
-                                    Uhrzeit_Erkennen(LLc, nib)
+                                    Uhrzeit_Erkennen(LLc, RowText)
                                     Result = dirmodul.GrabResponse(myCFpath + "TCR/TMP/" + Dateiname, NetzwerkPfad, True, False, REPuser, REPpass, False, "")
                                     Return True
                                 End If
@@ -174,17 +174,17 @@ Partial Public Class Form1
         End Try
     End Function
 
-    Public Sub Uhrzeit_Erkennen(llc As Integer, mynib As String)
+    Public Sub Uhrzeit_Erkennen(llc As Integer, RowText As String)
         Dim Stundefound As Integer
         Dim MinutesF As Integer
         Dim Hoursf As Integer
         Try
-            Stundefound = InStr(mynib, ":")
+            Stundefound = InStr(RowText, ":")
             If Stundefound > 3 Then
-                Hoursf = Val(Mid(mynib, Stundefound - 2, 2))
-                MinutesF = Val(Mid(mynib, Stundefound + 1, 2))
-                mynib = Mid(mynib, Stundefound, 30)
-                If InStr(mynib, "PM") > 1 Then Hoursf = Hoursf + 12
+                Hoursf = Val(Mid(RowText, Stundefound - 2, 2))
+                MinutesF = Val(Mid(RowText, Stundefound + 1, 2))
+                RowText = Mid(RowText, Stundefound, 30)
+                If InStr(RowText, "PM") > 1 Then Hoursf = Hoursf + 12
             Else
                 MinutesF = Val(Date.Now.Minute)
                 Hoursf = Val(Date.Now.Hour)
@@ -197,7 +197,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub KonDispatch(mytmpDir As String, MyIndex As String)
+    Private Sub KonDispatch(PcapPath As String, MyIndex As String)
 
 
         Try
@@ -209,23 +209,23 @@ Partial Public Class Form1
             ' has finished and the display is reset.
             NoHalt = True
 
-            Konvert(mytmpDir)
+            Konvert(PcapPath)
 
             ' The notification is sent only when the agent's column 4 still holds this index
             ' (its conference, the part before the first hyphen, as SOAP_Aktion compares it).
             If Agent(MyLc, 4) = Split(MyIndex, "-")(0) Then
                 Agent(MyLc, 6) = "False"
-                Dim myndex As Integer
-                myndex = InStr(mytmpDir, ".pcap")
-                If myndex > 0 Then
+                Dim PcapPos As Integer
+                PcapPos = InStr(PcapPath, ".pcap")
+                If PcapPos > 0 Then
                     ' The extension and folder are stripped, so C:\tmp\call.pcap becomes call. The
                     ' message then reads !LAST!<Agent column 0>!<index>!call.wav!<Agent column 1>.
-                    Dim mynib7 As String = Microsoft.VisualBasic.Mid(mytmpDir, 1, myndex - 1)
+                    Dim NameOnly As String = Microsoft.VisualBasic.Mid(PcapPath, 1, PcapPos - 1)
                     Dim zlc As Integer
-                    For zlc = Len(mytmpDir) To 1 Step -1
-                        If Microsoft.VisualBasic.Mid(mynib7, zlc, 1) = "\" Then
-                            mynib7 = Microsoft.VisualBasic.Mid(mynib7, zlc + 1, 255)
-                            ExternalApplication("!LAST!" + Agent(MyLc, 0) + "!" + MyIndex + "!" + Mid(mynib7, 1, myndex - 1) + ".wav!" + Agent(MyLc, 1))
+                    For zlc = Len(PcapPath) To 1 Step -1
+                        If Microsoft.VisualBasic.Mid(NameOnly, zlc, 1) = "\" Then
+                            NameOnly = Microsoft.VisualBasic.Mid(NameOnly, zlc + 1, 255)
+                            ExternalApplication("!LAST!" + Agent(MyLc, 0) + "!" + MyIndex + "!" + Mid(NameOnly, 1, PcapPos - 1) + ".wav!" + Agent(MyLc, 1))
                         End If
                     Next zlc
                 End If

@@ -191,18 +191,14 @@ Partial Public Class Form1
                             If CFp2 > 1 Then   ' Groesse vorhanden
                                 PCAPfiles(6) = Mid(CFinfo, 1, CFp2 - 1)
                                 If InStr(PCAPfiles(6), "K") Then
-                                    Dim angle1 As Long
                                     ' Val reads the leading number, so "1.5 M" becomes 1500000 and
                                     ' "12K" becomes 12000; the units are decimal thousands. After
                                     ' the K conversion the text holds digits only, so the M test
                                     ' below cannot match it again.
-                                    angle1 = CLng(Val(PCAPfiles(6)) * 1000)
-                                    PCAPfiles(6) = angle1.ToString
+                                    PCAPfiles(6) = CLng(Val(PCAPfiles(6)) * 1000).ToString
                                 End If
                                 If InStr(PCAPfiles(6), "M") Then
-                                    Dim angle2 As Long
-                                    angle2 = CLng(Val(PCAPfiles(6)) * 1000 * 1000)
-                                    PCAPfiles(6) = angle2.ToString
+                                    PCAPfiles(6) = CLng(Val(PCAPfiles(6)) * 1000 * 1000).ToString
 
                                 End If
 
@@ -421,7 +417,7 @@ Partial Public Class Form1
                     Meldung("Time error in add Security Info " & Err.Number.ToString & " - OrgDate:" & OrgDate & " - MCS:" & otext & " - mvel:" & mvel.ToString, True, False)
                 End Try
             Catch ex As Exception
-                Meldung("xml error in add Security Info " & Err.Number.ToString & " - Pcapf2:" & PCAPfiles(2) & " MZ:" & MZ1.ToString & " MCS:" & otext.ToString & " - mvel:" & mvel.ToString, True, False)
+                Meldung("xml error in add Security Info " & Err.Number.ToString & " - Pcapf2:" & PCAPfiles(2) & " MZ:" & MZ1.ToString & " MCS:" & otext & " - mvel:" & mvel.ToString, True, False)
             End Try
 
             mvel = 10

@@ -25,7 +25,6 @@ Partial Public Class Form1
             Dim ThisWebAuth = New DigestAuthFixer(SetupCFpath, SetupCFuser, SetupCFpass)
             Dim httpResult = String.Empty
             httpResult = ThisWebAuth.GrabResponse(SetupBasePath, SetupCFpath, False, False, SetupCFuser, SetupCFpass, False, "")
-            Dim slen = Len(httpResult)
             ListView1.Items.Clear()
             If (Len(httpResult) > 0) Then
                 Call WebStrgDecode(httpResult, SetupBasePath, SetupCFpath + SetupBasePath)

@@ -12,7 +12,7 @@ Partial Public Class Form1
     ''' With TCRec set, a repeated call to the same line may be held back or deleted instead.
     ''' </summary>
     Public Sub DateiSpeichern(ByVal mysearch As String)
-        Dim Jfile, Flocal, Fbase, Ftarget, fyear, fmonth, fday, DatePrefix, mytest, myCDR, myRtat, FileC As String
+        Dim Jfile, Flocal, Fbase, Ftarget, fyear, fmonth, fday, DatePrefix, mytest, myCDR, FileC As String
         Dim SaveIt, Rex As Boolean
         Dim TcaRow, fi, u As Integer
         If DeleteRecords Then
@@ -326,7 +326,7 @@ Partial Public Class Form1
             temp += "TCR/TMP/"
             Dim ahs As DigestAuthFixer = New DigestAuthFixer(SetupBasePath, SetupCFuser, SetupCFpass) ' MD5 response
             Dim myHTMLstatus As String = Nothing
-            myHTMLstatus = CStr(ahs.GrabResponse(temp, SetupBasePath, False, False, SetupCFuser, SetupCFpass, False, ""))
+            myHTMLstatus = ahs.GrabResponse(temp, SetupBasePath, False, False, SetupCFuser, SetupCFpass, False, "")
             ' This is a plain substring test, so Teiln "12" also matches "TCA-123".
             If InStr(myHTMLstatus, "TCA-" & Teiln) = 0 Then Exit Sub
             Myfile = StoreRoot & "FAV\" & Fname
@@ -364,7 +364,6 @@ Partial Public Class Form1
         Dim PcapSorted As IOrderedEnumerable(Of FileInfo)
         Dim httpstore As DigestAuthFixer
         Dim FileL As String
-        Dim myloops As Integer
         If Not httpMap Then ' Enumerate Files in normal Mode with path
             Try
                 ListView1.Items.Clear()
@@ -413,8 +412,7 @@ Partial Public Class Form1
 
                 httpstore = New DigestAuthFixer(NetzwerkPfad, SetupCFuser, SetupCFpass) ' MD5 response
                 FileL = Nothing
-                FileL = CStr(httpstore.GrabResponse(myCFpath, NetzwerkPfad, False, False, SetupCFuser, SetupCFpass, False, ""))
-                myloops = Len(FileL)
+                FileL = httpstore.GrabResponse(myCFpath, NetzwerkPfad, False, False, SetupCFuser, SetupCFpass, False, "")
                 If Len(FileL) > 0 Then 'Status Array
                     ListView1.Items.Clear()
                     WebStrgDecode(FileL, myCFpath, NetzwerkPfad & myCFpath)
@@ -453,8 +451,7 @@ Partial Public Class Form1
                 SetupCFpass = PasswBuffer.Text
                 httpstore = New DigestAuthFixer(NetzwerkPfad, SetupCFuser, SetupCFpass) ' MD5 response
                 Dim FileL As String = ""
-                FileL = CStr(httpstore.GrabResponse(myCFpath, NetzwerkPfad, False, False, SetupCFuser, SetupCFpass, False, ""))
-                Dim myloops As Integer = Len(FileL)
+                FileL = httpstore.GrabResponse(myCFpath, NetzwerkPfad, False, False, SetupCFuser, SetupCFpass, False, "")
                 If Len(FileL) > 0 Then 'Status Array
                     ' This is a plain substring test on the listing text, so a longer name that
                     ' contains Pfad also counts.

@@ -178,7 +178,7 @@ Partial Public Class Form1
             Return myaddr
         End Try
     End Function
-    Private Sub Listenx()
+    Private Sub ListenToAppServer()
         Do While client.Connected = True   'Verbindung zum Server pr?fen! 
             Try
                 ' This runs off the UI thread, so the line is handed to the list box through

@@ -42,11 +42,11 @@ Partial Public Class Form1
     Private PlayerLogLock As New Object() ' PlayerLog.txt is written by every player's thread
 
     Public MyFLC As Boolean = False
-    Public tx As New Thread(AddressOf Listenx)
-    Public tx2 As New Thread(AddressOf Listenx)
-    Public tx3 As New Thread(AddressOf Listenx)
-    Public tx4 As New Thread(AddressOf Listenx)
-    Public tx5 As New Thread(AddressOf Listenx)
+    Public tx As New Thread(AddressOf ListenToAppServer)
+    Public tx2 As New Thread(AddressOf ListenToAppServer)
+    Public tx3 As New Thread(AddressOf ListenToAppServer)
+    Public tx4 As New Thread(AddressOf ListenToAppServer)
+    Public tx5 As New Thread(AddressOf ListenToAppServer)
     Public CString(100, 5) As String
     Public SendToPL(50) As String
     Public SendToAppServer(50) As String
@@ -86,7 +86,7 @@ Partial Public Class Form1
         Dim RequestId As String
         Dim guid As String
         Dim h323 As String
-        Dim h3232 As String
+        Dim lastCn As String
         Dim e164 As String
         Dim userstate As String
         Dim version2 As String
@@ -209,7 +209,7 @@ Partial Public Class Form1
 
                     ' The "0" keys start the directory scan at the first page.
                     moh = "0"
-                    h3232 = ""
+                    lastCn = ""
                     guid = "0"
                     mohmoh = ""
                     mohtype = ""
@@ -222,8 +222,8 @@ Partial Public Class Form1
                     AgentCNT = 0
                     RAgentCNT = 0
                     ReDim Agent(800, 8)
-                    Dim loadersult As Boolean
-                    loadersult = False
+                    Dim loadResult As Boolean
+                    loadResult = False
 
                     Try
                         If My.Computer.FileSystem.FileExists(Pfad & "\RECagentlist.txt") Then
@@ -235,7 +235,7 @@ Partial Public Class Form1
                             Dim uinfo1 As cyraRio.pbx_wsdl.UserInfo
                             Dim inputagent As String
                             Dim temp As String
-                            Dim startDomZ As Double
+                            Dim waitStart As Double
                             Do
                                 Try
                                     inputagent = LineInput(1)
@@ -243,7 +243,7 @@ Partial Public Class Form1
                                     ' keeps the partial list and skips the directory scan. An
                                     ' empty file throws on the first read and leaves it False,
                                     ' which starts the scan.
-                                    loadersult = True
+                                    loadResult = True
 
                                     Dim uinfo As cyraRio.pbx_wsdl.UserInfo()
                                     ' Each line of the list file is looked up with a limit of one
@@ -325,23 +325,23 @@ Partial Public Class Form1
                                 End Try
                                 ' Waits 0.1 s between lookups while DoEvents keeps the form
                                 ' responsive.
-                                startDomZ = Microsoft.VisualBasic.Timer
+                                waitStart = Microsoft.VisualBasic.Timer
                                 Do
                                     Application.DoEvents()
-                                    If Val(Microsoft.VisualBasic.Timer) - Val(startDomZ) < 0 Then
-                                        startDomZ = Microsoft.VisualBasic.Timer 'Reset nach Tageswechsel
+                                    If Val(Microsoft.VisualBasic.Timer) - Val(waitStart) < 0 Then
+                                        waitStart = Microsoft.VisualBasic.Timer 'Reset nach Tageswechsel
                                     End If
-                                Loop Until Val(Microsoft.VisualBasic.Timer) - Val(startDomZ) > 0.1
+                                Loop Until Val(Microsoft.VisualBasic.Timer) - Val(waitStart) > 0.1
 
                             Loop Until EOF(1)
                         End If
 
                     Catch ex As Exception
-                        loadersult = False
+                        loadResult = False
                         Meldung("Error in read out Agent names: starting read out all names from PBX" & Err.Number.ToString, True, False)
                     End Try
                     FileClose(1)
-                    If loadersult = False Then
+                    If loadResult = False Then
                         Dim search As Integer = 1
                         Do
                             Dim counter As Integer = 1
@@ -403,7 +403,7 @@ Partial Public Class Form1
 
                                 End If
 
-                                h3232 = uinfo1.cn
+                                lastCn = uinfo1.cn
                                 counter = counter + 1
                             Next uinfo1
 
@@ -411,22 +411,22 @@ Partial Public Class Form1
                             ' then requested with every search key set to the last cn returned. A
                             ' short page ends the scan.
                             If counter = 11 Then
-                                moh = h3232
-                                guid = h3232
-                                h323 = h3232
-                                e164 = h3232
-                                userstate = h3232
+                                moh = lastCn
+                                guid = lastCn
+                                h323 = lastCn
+                                e164 = lastCn
+                                userstate = lastCn
                                 allset = True
                                 Echoresult = pbxTimer.Echo(pbxSession, pbxKey)
                             Else
                                 Exit Do
                             End If
-                            Dim startDomZ As Double = Microsoft.VisualBasic.Timer
+                            Dim waitStart As Double = Microsoft.VisualBasic.Timer
                             Do
-                                If Val(Microsoft.VisualBasic.Timer) - Val(startDomZ) < 0 Then
-                                    startDomZ = Microsoft.VisualBasic.Timer 'Reset nach Tagesumstellung
+                                If Val(Microsoft.VisualBasic.Timer) - Val(waitStart) < 0 Then
+                                    waitStart = Microsoft.VisualBasic.Timer 'Reset nach Tagesumstellung
                                 End If
-                            Loop Until Val(Microsoft.VisualBasic.Timer) - Val(startDomZ) > 0.1
+                            Loop Until Val(Microsoft.VisualBasic.Timer) - Val(waitStart) > 0.1
                             ' This caps the scan at 799 pages of 10 entries.
                             search = search + 1
                         Loop Until search > 799
@@ -485,19 +485,19 @@ Partial Public Class Form1
         On Error Resume Next
         Dim pbxUri As Uri = New Uri(pbxUrl)
 
-        Dim myPBX = New myPBX(Me)
-        myPBX.Url = pbxUrl
-        myPBX.PreAuthenticate = True
+        Dim pollPbx = New myPBX(Me)
+        pollPbx.Url = pbxUrl
+        pollPbx.PreAuthenticate = True
         ' Each SOAP request on this client gives up after 2000 ms.
-        myPBX.Timeout = 2000
+        pollPbx.Timeout = 2000
 
-        myPBX.Credentials = New System.Net.NetworkCredential(Konfig.PBXuser.Text, Konfig.PBXpassw.Text, "")
+        pollPbx.Credentials = New System.Net.NetworkCredential(Konfig.PBXuser.Text, Konfig.PBXpassw.Text, "")
 
         ' A separate connection group per client keeps its HTTP connections apart from other
         ' clients. seq is Shared, so the names run poll0, poll1 and so on across all instances.
-        myPBX.ConnectionGroupName = "poll" + seq.ToString()
+        pollPbx.ConnectionGroupName = "poll" + seq.ToString()
         seq = seq + 1
-        Return myPBX
+        Return pollPbx
     End Function
 
     Private Sub LinkCheck_Tick_1(sender As Object, e As EventArgs) Handles LinkCheck.Tick

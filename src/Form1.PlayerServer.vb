@@ -160,10 +160,10 @@ Partial Public Class Form1
                         End If
                     Next
                 End If
-                Dim [String] As String = con.streamr.ReadLine 'wait for a new message
-                If [String] Is Nothing Then Throw New IOException() ' the player has closed the link: removed below like a broken one
+                Dim request As String = con.streamr.ReadLine 'wait for a new message
+                If request Is Nothing Then Throw New IOException() ' the player has closed the link: removed below like a broken one
 
-                Dim cmd As String = Mid([String], 8, 2)
+                Dim cmd As String = Mid(request, 8, 2)
                 ' With a player password set, the file, note, log and stop commands wait for a correct SP.
                 If httplpw <> "" And Not PWok And InStr("de up SD SF SX TN SL TL SI ST TA", cmd) > 0 Then cmd = ""
                 Select Case cmd
@@ -171,7 +171,7 @@ Partial Public Class Form1
                         If httplpw = "" Then
                             con.streamw.WriteLine("iREC:SPOK")
                         Else
-                            If AESent(Mid([String], 10, 50)) <> httplpw Then
+                            If AESent(Mid(request, 10, 50)) <> httplpw Then
                                 con.streamw.WriteLine("iREC:SPNOK")
                             Else
                                 con.streamw.WriteLine("iREC:SPOK")
@@ -196,36 +196,36 @@ Partial Public Class Form1
 
                     Case "de"
                         If Len(MystorePath) > 1 Then
-                            Dim neu As String = InStore(MystorePath + "DEL\" + con.nick + "&" + Mid([String], 8, 99))
+                            Dim neu As String = InStore(MystorePath + "DEL\" + con.nick + "&" + Mid(request, 8, 99))
                             Dim Filename As FileStream = File.Create(neu)
                             Filename.Close()
                         End If
                     Case "up"
                         For y = 1 To 10
                             If SynchRec(y) = "" Then
-                                SynchRec(y) = Mid([String], 12, 199)
+                                SynchRec(y) = Mid(request, 12, 199)
                                 Exit For
                             End If
                         Next
                     Case "SD" 'Rootdirectory of  RECORD store
 
                         Try ' Safty net
-                            Dim Addins As String
+                            Dim newName As String
                             SetItems("MSG" + con.nick + " -Request File List")
-                            Dim mystoreadir = New IO.DirectoryInfo(InStore(MystorePath + Mid([String], 10, 7)))
+                            Dim mystoreadir = New IO.DirectoryInfo(InStore(MystorePath + Mid(request, 10, 7)))
                             Dim a As Integer
                             Dim myfiles() As FileInfo = mystoreadir.GetFiles("??_??_????_*.*")
                             If (myfiles.Count <> 0) Then
                                 Try
                                     For a = 0 To myfiles.Count - 1
-                                        Addins = Mid(myfiles(a).Name, 7, 5) + Mid(myfiles(a).Name, 4, 3) + Mid(myfiles(a).Name, 1, 3) + Mid(myfiles(a).Name, 12, 1000)
-                                        My.Computer.FileSystem.RenameFile(MystorePath + Mid([String], 10, 7) + "\" + myfiles(a).Name, Addins)
+                                        newName = Mid(myfiles(a).Name, 7, 5) + Mid(myfiles(a).Name, 4, 3) + Mid(myfiles(a).Name, 1, 3) + Mid(myfiles(a).Name, 12, 1000)
+                                        My.Computer.FileSystem.RenameFile(MystorePath + Mid(request, 10, 7) + "\" + myfiles(a).Name, newName)
                                     Next
                                 Catch ex As Exception
                                     Meldung("Error in nename bad filemnames" + con.nick + " " + Err.ToString, True, False)
                                 End Try
                             End If
-                            Dim myfiles2() As FileInfo = mystoreadir.GetFiles(Mid([String], 10, 1000))
+                            Dim myfiles2() As FileInfo = mystoreadir.GetFiles(Mid(request, 10, 1000))
                             For d = 0 To myfiles2.Count - 1
                                 If InStr(myfiles2(d).Name, ".wav") > 0 Or InStr(myfiles2(d).Name, ".mp3") > 0 Then
 
@@ -239,7 +239,7 @@ Partial Public Class Form1
                     Case "SF" 'Single File
                         Try ' Safty net
                             SetItems("MSG" + con.nick + " -Request File")
-                            Dim FileBy() As Byte = My.Computer.FileSystem.ReadAllBytes(InStore(MystorePath + Mid([String], 10, 7) + "\" + Mid([String], 10, 120)))
+                            Dim FileBy() As Byte = My.Computer.FileSystem.ReadAllBytes(InStore(MystorePath + Mid(request, 10, 7) + "\" + Mid(request, 10, 120)))
                             con.streamw.WriteLine(Convert.ToBase64String(FileBy))
                         Catch ex As Exception
                             SetItems("ERR" + con.nick + " -Request File Error " + Err.ToString)
@@ -249,10 +249,10 @@ Partial Public Class Form1
                         Dim mystr As String = ""
                         Try ' Safty net
                             SetItems("MSG" + con.nick + " -Request XML")
-                            mystr = InStore(MystorePath + Mid([String], 10, 7) + "\" + Mid([String], 10, 120))
+                            mystr = InStore(MystorePath + Mid(request, 10, 7) + "\" + Mid(request, 10, 120))
                             If My.Computer.FileSystem.FileExists(mystr) Then
                                 Dim fileText As String = My.Computer.FileSystem.ReadAllText(mystr)
-                                mystr = RTrim(Mid([String], 10, 120)) + fileText
+                                mystr = RTrim(Mid(request, 10, 120)) + fileText
                                 con.streamw.WriteLine("iREC:SX" + mystr)
                             End If
                         Catch ex As Exception
@@ -260,12 +260,12 @@ Partial Public Class Form1
                         End Try
                         'notes format
                         Try ' Safty net
-                            Dim i As Integer = InStr(Mid([String], 10, 120), ".xml")
+                            Dim i As Integer = InStr(Mid(request, 10, 120), ".xml")
                             If i > 0 Then
-                                mystr = InStore(MystorePath + Mid([String], 10, 7) + "\" + Mid([String], 10, i) + "txt")
+                                mystr = InStore(MystorePath + Mid(request, 10, 7) + "\" + Mid(request, 10, i) + "txt")
                                 If My.Computer.FileSystem.FileExists(mystr) Then
                                     Dim fileText As String = My.Computer.FileSystem.ReadAllText(mystr)
-                                    mystr = RTrim(Mid([String], 10, 120)) + fileText
+                                    mystr = RTrim(Mid(request, 10, 120)) + fileText
                                     con.streamw.WriteLine("iREC:SN" + mystr)
                                 End If
                             End If
@@ -276,9 +276,9 @@ Partial Public Class Form1
                         Try ' Safty net              
                             SetItems("MSG" + con.nick + " -Note Received")
 
-                            Dim i As Integer = InStr([String], ".txtXXX")
+                            Dim i As Integer = InStr(request, ".txtXXX")
                             If i > 0 Then
-                                My.Computer.FileSystem.WriteAllText(InStore(MystorePath + Mid([String], 10, 7) + "\" + Mid([String], 10, i - 6)), Mid([String], i + 7, 400), False)
+                                My.Computer.FileSystem.WriteAllText(InStore(MystorePath + Mid(request, 10, 7) + "\" + Mid(request, 10, i - 6)), Mid(request, i + 7, 400), False)
                             End If
 
                         Catch ex As Exception
@@ -290,17 +290,17 @@ Partial Public Class Form1
                         Dim adres As String = ""
                         Try ' Safty net
                             SetItems("MSG" + con.nick + " -Request Directory List")
-                            adres = Mid([String], 10, 100)
+                            adres = Mid(request, 10, 100)
                             If adres = "" Or adres = "\" Then adres = MystorePath
                             If My.Computer.FileSystem.DirectoryExists(adres) Then
                                 Dim mystoreadir = New IO.DirectoryInfo(adres)
 
-                                Dim window As Integer
+                                Dim dirIndex As Integer
 
-                                Dim myfiles() As IO.DirectoryInfo = mystoreadir.GetDirectories
-                                For window = 0 To myfiles.Count - 1
-                                    Dim year As String = Mid(myfiles(window).Name, 1, 4)
-                                    Dim month As String = Mid(myfiles(window).Name, 6, 2)
+                                Dim subDirs() As IO.DirectoryInfo = mystoreadir.GetDirectories
+                                For dirIndex = 0 To subDirs.Count - 1
+                                    Dim year As String = Mid(subDirs(dirIndex).Name, 1, 4)
+                                    Dim month As String = Mid(subDirs(dirIndex).Name, 6, 2)
 
                                     If Val(year) > 2011 And Val(month) > 0 Then
                                         If Val(year) < 2099 And Val(month) < 13 Then
@@ -318,7 +318,7 @@ Partial Public Class Form1
                             SyncLock PlayerLogLock ' one player thread at a time opens the log
                                 FileClose(77)
                                 FileOpen(77, MystorePath + "LOG\" + "PlayerLog.txt", OpenMode.Append)
-                                PrintLine(77, DateTime.Now + "," + con.nick + "," + Mid([String], 10, 100))
+                                PrintLine(77, DateTime.Now + "," + con.nick + "," + Mid(request, 10, 100))
                                 FileClose(77)
                             End SyncLock
 
@@ -329,7 +329,7 @@ Partial Public Class Form1
                         Dim mystr As String = ""
                         Try ' Safty net 
                             SetItems("MSG" + con.nick + " -Request file info")
-                            mystr = InStore(MystorePath + Mid([String], 10, 7) + "\" + Mid([String], 10, 120))
+                            mystr = InStore(MystorePath + Mid(request, 10, 7) + "\" + Mid(request, 10, 120))
                             If My.Computer.FileSystem.FileExists(mystr) Then
                                 Dim info As FileInfo = My.Computer.FileSystem.GetFileInfo(mystr)
                                 Dim Pak As String
@@ -342,13 +342,13 @@ Partial Public Class Form1
                         con.streamw.WriteLine("iREC:SI" + mystr)
                         'Dirct commands
                     Case "ST" 'Stop command  
-                        If InStr([String], "STOPRECORDER") > 0 Then Anhalten()
+                        If InStr(request, "STOPRECORDER") > 0 Then Anhalten()
                         'Avaya stuff
                     Case "TA" 'Avaya Summary
-                        Dim adress As String = MystorePath + Mid([String], 10, 7) + "\"
-                        If InStr([String], " ! ") > 0 Then
-                            Dim n As String = Mid([String], 10, InStr([String], " ! ") - 10)
-                            Dim m As String = Mid([String], (InStr([String], " ! ") + 3), 6)
+                        Dim adress As String = MystorePath + Mid(request, 10, 7) + "\"
+                        If InStr(request, " ! ") > 0 Then
+                            Dim n As String = Mid(request, 10, InStr(request, " ! ") - 10)
+                            Dim m As String = Mid(request, (InStr(request, " ! ") + 3), 6)
                             Dim z As String
                             Try
                                 Dim x As Integer

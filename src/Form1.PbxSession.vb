@@ -470,8 +470,7 @@ Partial Public Class Form1
                 PBXlink.BackColor = Color.GreenYellow
                 LICTest()
                 ' A new poll client is built for each successful reconnect.
-                Dim pollPBX As myPBX = initPollPbxLink()
-                pollPBX.startPolling()
+                initPollPbxLink().startPolling()
             End If
 
         End If

@@ -197,8 +197,7 @@ Partial Public Class Form1
                     Case "de"
                         If Len(MystorePath) > 1 Then
                             Dim neu As String = InStore(MystorePath + "DEL\" + con.nick + "&" + Mid(request, 8, 99))
-                            Dim Filename As FileStream = File.Create(neu)
-                            Filename.Close()
+                            File.Create(neu).Close()
                         End If
                     Case "up"
                         For y = 1 To 10
@@ -332,9 +331,7 @@ Partial Public Class Form1
                             mystr = InStore(MystorePath + Mid(request, 10, 7) + "\" + Mid(request, 10, 120))
                             If My.Computer.FileSystem.FileExists(mystr) Then
                                 Dim info As FileInfo = My.Computer.FileSystem.GetFileInfo(mystr)
-                                Dim Pak As String
-                                Pak = info.Length.ToString("0000000000") + Mid(info.LastWriteTime.ToString + Space(20), 1, 20) + Mid(info.CreationTime.ToString + Space(20), 1, 20) + info.Name
-                                mystr = "" + Pak
+                                mystr = info.Length.ToString("0000000000") + Mid(info.LastWriteTime.ToString + Space(20), 1, 20) + Mid(info.CreationTime.ToString + Space(20), 1, 20) + info.Name
                             End If
                         Catch ex As Exception
                             SetItems("ERR" + con.nick + " -Request file info Error " + Err.ToString)
@@ -439,7 +436,7 @@ Partial Public Class Form1
             End If
 
             IPport = Val(Konfig.PlayerPort.Text)
-            Meldung("Get IP adapter address " + MyOwnIP.ToString + " player port " + IPport.ToString, True, False)
+            Meldung("Get IP adapter address " + MyOwnIP + " player port " + IPport.ToString, True, False)
         Catch ex As Exception
             Meldung("Error " + Err.Number.ToString + "  in getting IP adapter address", True, True)
         End Try

@@ -24,8 +24,7 @@ Public Class myPBX
 
     Private Sub pollCB(ByVal sender As Object, ByVal e As pbx_wsdl.PollCompletedEventArgs) Handles Me.PollCompleted
         Try
-            Dim threadentry2 As New threadentry2(AddressOf Me.callPollResult)
-            form.Invoke(threadentry2, form, e) ' Invoke causes GUI Actions to run in the GUI Thread (IMPORTANT!)
+            form.Invoke(New threadentry2(AddressOf Me.callPollResult), form, e) ' Invoke causes GUI Actions to run in the GUI Thread (IMPORTANT!)
             form.pollActive -= 1
         Catch ex As Exception
             Form1.Meldung("Error in callPoll Result" & Err().ToString, True, False)

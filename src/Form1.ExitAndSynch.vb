@@ -17,7 +17,7 @@ Partial Public Class Form1
         MapCF = False
         Edition = "Recorder 2014"
         Version = "2014"
-        Build = Application.ProductVersion.ToString
+        Build = Application.ProductVersion
         Build = Mid(Build, 5, 3)
         If InStr(Build, ".") > 0 Then Build = " [" & Mid(Build, 1, InStr(Build, ".") - 1) & "]"
         Version = Version & " " & Build
@@ -342,9 +342,7 @@ nope:
                 Meldung("Recorder Stop - Demo Mode!", True, True)
                 Setuplamp.BackColor = Color.Red
                 Dim text1 As MsgBoxResult
-                Dim text2 As String
-                text2 = "Voice Recorder" & Chr(13) & Chr(10) & "DEMO TIMEOUT" & Chr(13) & Chr(10)
-                text1 = MsgBox(text2, MsgBoxStyle.OkOnly, "Info - pelvovo VoiceRecorder")
+                text1 = MsgBox("Voice Recorder" & Chr(13) & Chr(10) & "DEMO TIMEOUT" & Chr(13) & Chr(10), MsgBoxStyle.OkOnly, "Info - pelvovo VoiceRecorder")
                 End
             End If
         Else
@@ -407,7 +405,7 @@ ganz:
             Dim fol As FileInfo() = dir.GetFiles("*.*") ' get all files
             Dim filesx As IOrderedEnumerable(Of FileInfo) = fol.OrderBy(Function(f) f.LastWriteTime) ' order them by writetime
             Dim zihlff As Integer = 1
-            Dim RecID As String = filesx(0).Name.ToString
+            Dim RecID As String = filesx(0).Name
             Dim OffRec As String = RecID
             Dim playerIPa As String
             If InStr(RecID, "&") > 0 Then

@@ -58,10 +58,8 @@ Partial Public Class Form1
         If HJpointer = 1 Then ' Reporting
             SysStatus.Text = "Check Link to Reporting"
             Application.DoEvents()
-            Dim rippadr As String
-            rippadr = Konfig.RepIPadr.Text
             Dim Repingok As Boolean = True
-            If My.Computer.Network.Ping(PureIP(rippadr), 800) Then
+            If My.Computer.Network.Ping(PureIP(Konfig.RepIPadr.Text), 800) Then
                 SysStatus.Text = "Ping result o.k."
                 RepStbActive = False
             Else

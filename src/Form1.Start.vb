@@ -80,8 +80,7 @@ Partial Public Class Form1
             Meldung("Try to reach " & NWpath, True, False)
             Dim doa As New DigestAuthFixer(NWpath, Anwender, Schluessel)
 
-            Dim tmpstring As String = Nothing
-            tmpstring = doa.GrabResponse(CFpath, NWpath, False, False, Anwender, Schluessel, False, "")
+            doa.GrabResponse(CFpath, NWpath, False, False, Anwender, Schluessel, False, "")
             httpDriveOK = True
         Catch ex As Exception
             Meldung("Error in reaching http Drive " & ex.Message, True, False)
@@ -146,7 +145,7 @@ Partial Public Class Form1
         Pfad = Application.StartupPath & "\"
         Dim RECPATH As Boolean = False
         DienstMode = False
-        Dim commandLineArgs As String() = Environment.GetCommandLineArgs().ToArray()
+        Dim commandLineArgs As String() = Environment.GetCommandLineArgs()
 
         If (commandLineArgs.Count - 1) >= 1 Then
             For i As Integer = 1 To (commandLineArgs.Count - 1)

@@ -145,13 +145,13 @@ nope:
         Application.DoEvents()
         Dim weiter As Boolean = False
         Dim time As DateTime = DateTime.Now
-        Dim sonst As Integer = time.Second
+        Dim sekunden As Integer = time.Second
         Do
             time = DateTime.Now
-            If time.Second >= sonst Then
-                If System.DateTime.Now.Second - sonst > 2 Then weiter = True
+            If time.Second >= sekunden Then
+                If System.DateTime.Now.Second - sekunden > 2 Then weiter = True
             Else
-                sonst = 0
+                sekunden = 0
             End If
         Loop Until weiter = True
         End
@@ -190,12 +190,12 @@ nope:
     End Sub
     Private Sub NrRecLesen()
         On Error Resume Next
-        Dim AccCNT As Long
+        Dim recCount As Long
         FileClose(78)
         FileOpen(78, Pfad & "iRec_Rec_CNT.text", OpenMode.Input)
-        AccCNT = Val(LineInput(78))
+        recCount = Val(LineInput(78))
         FileClose(78)
-        TotRec.Text = AccCNT.ToString("0000000")
+        TotRec.Text = recCount.ToString("0000000")
     End Sub
 
     Private Sub GoKonfig_Click(sender As System.Object, _
@@ -273,23 +273,23 @@ nope:
             Return Text
         End Try
     End Function
-    Private Function Audioentschl(ByVal MyEncodet As String)
+    Private Function Audioentschl(ByVal encPath As String)
         Dim fehlerort As Integer = 0
         Try
-            Dim filename As String = MyEncodet & ".x"
-            Dim Nume As String = MyEncodet
+            Dim filename As String = encPath & ".x"
+            Dim bareName As String = encPath
             Do
-                Nume = Mid(Nume, 2, 170)
-            Loop While InStr(Nume, "\") <> 0
-            Dim txt As String = My.Computer.FileSystem.ReadAllText(MyEncodet)
+                bareName = Mid(bareName, 2, 170)
+            Loop While InStr(bareName, "\") <> 0
+            Dim txt As String = My.Computer.FileSystem.ReadAllText(encPath)
             txt = AESent(txt)
             If AESnoGo Then Return False ' not decrypted: the file stays as it is
             Dim data As Byte() = System.Text.Encoding.GetEncoding(1252).GetBytes(txt)
             My.Computer.FileSystem.WriteAllBytes(filename, data, False)
             fehlerort = 1
-            My.Computer.FileSystem.DeleteFile(MyEncodet)
+            My.Computer.FileSystem.DeleteFile(encPath)
             fehlerort = 2
-            My.Computer.FileSystem.RenameFile(filename, Nume)
+            My.Computer.FileSystem.RenameFile(filename, bareName)
             Return True
         Catch ex As Exception
             Return False
@@ -341,8 +341,8 @@ nope:
             If DemoCNT > 240 Then
                 Meldung("Recorder Stop - Demo Mode!", True, True)
                 Setuplamp.BackColor = Color.Red
-                Dim text1 As MsgBoxResult
-                text1 = MsgBox("Voice Recorder" & Chr(13) & Chr(10) & "DEMO TIMEOUT" & Chr(13) & Chr(10), MsgBoxStyle.OkOnly, "Info - pelvovo VoiceRecorder")
+                Dim antwort As MsgBoxResult
+                antwort = MsgBox("Voice Recorder" & Chr(13) & Chr(10) & "DEMO TIMEOUT" & Chr(13) & Chr(10), MsgBoxStyle.OkOnly, "Info - pelvovo VoiceRecorder")
                 End
             End If
         Else
@@ -402,10 +402,10 @@ ganz:
             Dim dir As New DirectoryInfo(Konfig.Storepath.Text & "DEL\")
             Dim files As ReadOnlyCollection(Of String) = My.Computer.FileSystem.GetFiles(Konfig.Storepath.Text & "DEL\")
             If files.Count = 0 Then Exit Sub
-            Dim fol As FileInfo() = dir.GetFiles("*.*") ' get all files
-            Dim filesx As IOrderedEnumerable(Of FileInfo) = fol.OrderBy(Function(f) f.LastWriteTime) ' order them by writetime
-            Dim zihlff As Integer = 1
-            Dim RecID As String = filesx(0).Name
+            Dim allFiles As FileInfo() = dir.GetFiles("*.*") ' get all files
+            Dim sortedFiles As IOrderedEnumerable(Of FileInfo) = allFiles.OrderBy(Function(f) f.LastWriteTime) ' order them by writetime
+            Dim dotPos As Integer = 1
+            Dim RecID As String = sortedFiles(0).Name
             Dim OffRec As String = RecID
             Dim playerIPa As String
             If InStr(RecID, "&") > 0 Then
@@ -417,8 +417,8 @@ ganz:
             Do
                 RecID = Mid(RecID, 2, 99)
             Loop While InStr(RecID, "_") <> 0
-            zihlff = InStr(RecID, ".") ' take off file extension
-            If zihlff > 0 Then RecID = Mid(RecID, 1, zihlff - 1)
+            dotPos = InStr(RecID, ".") ' take off file extension
+            If dotPos > 0 Then RecID = Mid(RecID, 1, dotPos - 1)
 
             If Konfig.NoSynch.Checked = False Then
                 If InStr(RecID, "-") > 0 Then RecID = Mid(RecID, 1, InStr(RecID, "-") - 1) ' remove timeslot

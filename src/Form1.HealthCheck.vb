@@ -222,7 +222,7 @@ Partial Public Class Form1
                 If Val(Konfig.AutoClear.Text) > 98 Then GoTo nodel
                 Dim di As DirectoryInfo = New DirectoryInfo(StoreRoot)
                 Dim diar1 As DirectoryInfo() = di.GetDirectories
-                Dim Latsync As String
+                Dim MonatJahr As String
                 Dim JahrTxt As String
                 Dim j As Integer
                 Dim MonatTxt As String
@@ -235,10 +235,10 @@ Partial Public Class Form1
                     ' left alone.
                     If Val(JahrTxt) > 2011 And Val(MonatTxt) > 0 Then
                         If Val(JahrTxt) < 2099 And Val(MonatTxt) < 13 Then
-                            Latsync = MonatTxt & "." & JahrTxt
+                            MonatJahr = MonatTxt & "." & JahrTxt
                             ' DateDiff with "m" counts month boundaries, so the day of the month
                             ' does not matter.
-                            Mondiff = DateDiff("m", Latsync, dd)
+                            Mondiff = DateDiff("m", MonatJahr, dd)
                             If Val(Konfig.AutoClear.Text) > 1 Then
 
                                 ' Same as Mondiff >= AutoClear. With AutoClear 3, a folder three
@@ -246,17 +246,17 @@ Partial Public Class Form1
                                 If Mondiff > Val(Konfig.AutoClear.Text) - 1 Then
                                     Try
                                         'An dieser Stelle synch delete ohne PCAP
-                                        Dim dela As String
+                                        Dim markerPrefix As String
                                         ' Unless NoSynch is checked, an empty marker named
                                         ' "Recorder Auto Delete& " plus the file name goes into
                                         ' the DEL folder under MystorePath for each file.
                                         If Konfig.NoSynch.Checked = False Then
-                                            dela = MystorePath & "DEL\Recorder Auto Delete& "
+                                            markerPrefix = MystorePath & "DEL\Recorder Auto Delete& "
                                             Dim di1 As New IO.DirectoryInfo(StoreRoot & Diar1(j).Name)
                                             Dim aryFi As IO.FileInfo() = di1.GetFiles()
                                             Dim SyncFile As System.IO.FileStream
                                             For j1 = 0 To aryFi.Count - 1
-                                                SyncFile = System.IO.File.Create(dela & aryFi(j1).Name)
+                                                SyncFile = System.IO.File.Create(markerPrefix & aryFi(j1).Name)
                                                 SyncFile.Close()
                                             Next
                                         End If
@@ -416,13 +416,13 @@ nodel:
     ''' </summary>
     Function ApathAufl(ByVal apath As String)
         apath = RTrim(apath)
-        Dim lddrv As String = ""
+        Dim slash As String = ""
         If InStr(apath, "/") > 0 Then
-            If Mid(apath, Len(apath), 1) <> "/" Then lddrv = "/"
+            If Mid(apath, Len(apath), 1) <> "/" Then slash = "/"
         Else
-            If Mid(apath, Len(apath), 1) <> "\" Then lddrv = "\"
+            If Mid(apath, Len(apath), 1) <> "\" Then slash = "\"
         End If
-        apath = apath & lddrv
+        apath = apath & slash
         Return apath
     End Function
 

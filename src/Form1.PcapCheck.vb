@@ -19,11 +19,11 @@ Partial Public Class Form1
     Public Sub OldSave(apath As String) ' apath = full path name to file
         Dim i As Integer = 0
         Try
-            Dim myht As String
-            myht = MyConfStr ' for single file and not too long list good so far
+            Dim confNummer As String
+            confNummer = MyConfStr ' for single file and not too long list good so far
             ' Only the part before the first "-" is sent to reporting, e.g. "123-4" gives "123".
-            If InStr(myht, "-") > 0 Then
-                myht = Mid(myht, 1, InStr(myht, "-") - 1)
+            If InStr(confNummer, "-") > 0 Then
+                confNummer = Mid(confNummer, 1, InStr(confNummer, "-") - 1)
             End If
             i = 1
             Dim t As Double = Microsoft.VisualBasic.Timer
@@ -42,7 +42,7 @@ Partial Public Class Form1
                 End If
             Loop While RepRekur = True
             i = 2
-            ReportingT(myht)
+            ReportingT(confNummer)
             ' Without a reporting answer, the file and the retry table stay untouched.
             If ReportingOK = False Then   ' Reporting aborted due to some reason like reporting not running
                 Exit Sub
@@ -98,21 +98,21 @@ Partial Public Class Form1
                 i = 12
                 Dim elnp As Integer = 0
                 Try
-                    Dim hichgef As Boolean = False
+                    Dim veraltet As Boolean = False
                     ' PCAPfiles(5) is read with the year at characters 1-4, the month at 6-7 and the
                     ' day at 9-10. A day of 0 or unreadable text skips the age check.
                     Dim Dt As Integer = Val(Mid(PCAPfiles(5), 9, 2))
                     If Dt <> 0 Then
                         ' More than 4 days old counts as stale, e.g. day 3 checked on day 8 gives 5.
                         If DateDiff(DateInterval.Day, DateSerial(Val(Mid(PCAPfiles(5), 1, 4)), Val(Mid(PCAPfiles(5), 6, 2)), Dt), Date.Now) > 4 Then
-                            hichgef = True
+                            veraltet = True
                         End If
                     End If
                     ' Stale files without a record are copied to LOG and deleted without entering
                     ' the retry table.
-                    If hichgef = True Then
+                    If veraltet = True Then
                         Meldung("CDR ticket " & ListView1.Items(ListVpointer - 1).SubItems(0).Text & " not found, delete because Datedif: now= " & Date.Now & " - Filedate = " & PCAPfiles(5), True, False)
-                        Meldung("Requesto to reporting: " & myht & " Response from Reporting: " & myDBGstring, True, False)
+                        Meldung("Requesto to reporting: " & confNummer & " Response from Reporting: " & myDBGstring, True, False)
                         NotSave(apath & PCAPfiles(0))
                         DateiLoeschen(apath)
                         Exit Sub
@@ -120,7 +120,7 @@ Partial Public Class Form1
                 Catch ex As Exception
                     Meldung("Error waiting for timeout1 " & Err.Number.ToString & " elnp=" & elnp.ToString & "Filedatum=" & Mid(PCAPfiles(5), 1, 4) & " " & Mid(PCAPfiles(5), 6, 2) & " " & Mid(PCAPfiles(5), 9, 2) & " 00 00 00now=" & Date.Now, True, False)
                     Meldung("Error waiting for timeout2 Pcapfile(0)=" & PCAPfiles(0) & " Pcapfile(1)=" & PCAPfiles(1) & " Pcapfile(2)=" & PCAPfiles(2) & " Pcapfile(3)=" & PCAPfiles(3) & " Pcapfile(4)=" & PCAPfiles(4) & " Pcapfile(5)=" & PCAPfiles(5) & " Pcapfile(6)=" & PCAPfiles(6), True, False)
-                    Meldung("Error waiting for timeout3 apath=" & apath & " myht=" & myht, True, False)
+                    Meldung("Error waiting for timeout3 apath=" & apath & " myht=" & confNummer, True, False)
                 End Try
                 i = 13
                 Dim SVCrec As Integer = -1
@@ -208,7 +208,7 @@ Partial Public Class Form1
                                                 i = 29
                                                 If DateiDa(chname) = True Then
                                                     Meldung("File " & chname & " - deleted, no response from reporting ", True, False)
-                                                    Meldung("Requesto to reporting: " & myht & " Response from Reporting: " & myDBGstring, True, False)
+                                                    Meldung("Requesto to reporting: " & confNummer & " Response from Reporting: " & myDBGstring, True, False)
                                                     NotSave(apath & PCAPfiles(0))
                                                     DateiLoeschen(apath) ' delete RAW file
                                                     If KONFIG.AlarmNoCDR.Checked = True Then
@@ -521,44 +521,44 @@ Partial Public Class Form1
 
     Public Sub Slavecheck()
         Dim j As Integer
-        Dim dismount As Boolean = False
+        Dim checkDue As Boolean = False
         Dim mm As Integer
         Dim SlS As Integer
         Dim SlE As Integer
         Dim Rmin As Long
         Try
-            dismount = False
+            checkDue = False
             For j = 0 To KONFIG.SlaveView.Items.Count - 1
                 If KONFIG.SlaveView.Items(j).SubItems(1).Text <> "" Then
                     ' "HHMM" text gives minutes since midnight, e.g. "2230" gives 1350.
                     SlS = Val(Mid(KONFIG.SlaveView.Items(j).SubItems(7).Text, 1, 2)) * 60 + Val(Mid(KONFIG.SlaveView.Items(j).SubItems(7).Text, 3, 2))
                     SlE = Val(Mid(KONFIG.SlaveView.Items(j).SubItems(8).Text, 1, 2)) * 60 + Val(Mid(KONFIG.SlaveView.Items(j).SubItems(8).Text, 3, 2))
                     mm = Date.Now.Hour * 60 + Date.Now.Minute
-                    dismount = False
+                    checkDue = False
                     ' Both zero or equal means the window is always open. A start after the end
                     ' wraps midnight, e.g. 2200 to 0600 is open after 1320 or before 360. The
                     ' bounds themselves are excluded.
                     If SlS = 0 And SlE = 0 Then
-                        dismount = True
+                        checkDue = True
                     Else
                         If SlS = SlE Then
-                            dismount = True
+                            checkDue = True
                         ElseIf SlS < SlE Then
                             If mm > SlS And mm < SlE Then
-                                dismount = True
+                                checkDue = True
                             End If
                         Else
                             If mm > SlS Or mm < SlE Then
-                                dismount = True
+                                checkDue = True
                             End If
                         End If
                     End If
-                    If dismount = True Then
-                        dismount = False
+                    If checkDue = True Then
+                        checkDue = False
                         ' Column 6 is the interval in minutes and column 9 the last check. The
                         ' first visit only stamps the time.
                         If Val(KONFIG.SlaveView.Items(j).SubItems(6).Text) = 0 Then
-                            dismount = True
+                            checkDue = True
                         Else
                             Try
                                 If KONFIG.SlaveView.Items(j).SubItems(9).Text = "" Or KONFIG.SlaveView.Items(j).SubItems(9).Text = Nothing Then
@@ -569,7 +569,7 @@ Partial Public Class Form1
                                 ' interval 30 and last check 10:00 becomes due at 10:31.
                                 If Val(KONFIG.SlaveView.Items(j).SubItems(6).Text) - Rmin < 0 Then
                                     KONFIG.SlaveView.Items(j).SubItems(9).Text = Date.Now.ToString
-                                    dismount = True
+                                    checkDue = True
                                 End If
                             Catch ex As Exception
                                 Meldung("Error check timeframe" & Err.ToString, True, False)
@@ -581,16 +581,16 @@ Partial Public Class Form1
                 ' selection controls.
                 If KONFIG.SlaveView.Items(j).SubItems(11).Text = "1" Then
                     KONFIG.SlaveView.Items(j).SubItems(11).Text = ""
-                    dismount = True
+                    checkDue = True
                     ReadSlave.Text = "Read" ' set to reset list by next check
                     SlaveCombo.Text = ""  ' set to reset list by next check
                 End If
                 ' An interval of 0 disables the slave, even for a forced check.
                 If Val(KONFIG.SlaveView.Items(j).SubItems(6).Text) = 0 Then
-                    dismount = False  ' if delete old data is zero then ignore
+                    checkDue = False  ' if delete old data is zero then ignore
                 End If
 
-                If dismount = True Then
+                If checkDue = True Then
                     MasterSlave.Text = "Slave: " & KONFIG.SlaveView.Items(j).SubItems(0).Text
                     Meldung("Checking " & MasterSlave.Text, False, False)
                     ' wevdaf is set per slave because OldSave's file checks read it.

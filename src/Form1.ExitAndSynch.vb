@@ -341,8 +341,10 @@ nope:
             If DemoCNT > 240 Then
                 Meldung("Recorder Stop - Demo Mode!", True, True)
                 Setuplamp.BackColor = Color.Red
-                Dim antwort As MsgBoxResult
-                antwort = MsgBox("Voice Recorder" & Chr(13) & Chr(10) & "DEMO TIMEOUT" & Chr(13) & Chr(10), MsgBoxStyle.OkOnly, "Info - pelvovo VoiceRecorder")
+                Dim text1 As MsgBoxResult
+                Dim text2 As String
+                text2 = "Voice Recorder" & Chr(13) & Chr(10) & "DEMO TIMEOUT" & Chr(13) & Chr(10)
+                text1 = MsgBox(text2, MsgBoxStyle.OkOnly, "Info - pelvovo VoiceRecorder")
                 End
             End If
         Else

@@ -212,13 +212,13 @@ Partial Public Class Form1
             Dim isUpdate As Boolean = False
             Dim nextT As Double
             If InStr(ConfID, "path=") = 0 Then 'not reporting file - asking reporting
-                If PainChek Then
+                If VerboseLog Then
                     Meldung("Ask Reporting for ticket: " & ConfID, False, False)
                 Else
                     Meldung("Ask Reporting", False, False)
                 End If
             Else 'reporting file name
-                If PainChek Then
+                If VerboseLog Then
                     Meldung("Update Reporting ticket " & ConfID, False, False)
                 Else
                     Meldung("Update Reporting", False, False)

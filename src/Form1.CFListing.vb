@@ -7,7 +7,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Parses an HTML file listing row by row and adds one ListView row for each table row that
-    ''' contains .pcap. wevdaf picks the layout: False for plain table cells, True for WebDav class
+    ''' contains .pcap. IsWebDav picks the layout: False for plain table cells, True for WebDav class
     ''' markers. A date or time that cannot be read falls back to the current date and time, with a
     ''' warning.
     ''' </summary>
@@ -33,7 +33,7 @@ Partial Public Class Form1
 
                     ' vom http - Server laden
 
-                    If Not (wevdaf) Then 'Alter HTTP SERVER decode CF
+                    If Not (IsWebDav) Then 'Alter HTTP SERVER decode CF
                         Dim Stunde As String = System.DateTime.Now.Hour.ToString("00")
                         Dim Minuten As String = DateTime.Now.Minute.ToString("00")
 

@@ -80,7 +80,7 @@ Partial Public Class Form1
 					Try
 						seg = My.Computer.FileSystem.GetFileInfo(TResultFile)
 						myL = seg.Length
-						If PainChek Then Meldung("File lenght Pcap File " + myL.ToString, False, False)
+						If VerboseLog Then Meldung("File lenght Pcap File " + myL.ToString, False, False)
 					Catch myEx As Exception
 						Meldung("Error in getting File info on local drive " & Err.Number, False, False)
 					End Try
@@ -436,7 +436,7 @@ Partial Public Class Form1
 				If Not FileConvert Then
 					Try
 						FinalFile = (StoreRoot + ActPath + Mid(PathStem + Entschl, Len(StoreRoot) + 5, 255))
-						If PainChek Then Meldung("Move file from " & PathStem & Entschl & " to " & FinalFile, False, False)
+						If VerboseLog Then Meldung("Move file from " & PathStem & Entschl & " to " & FinalFile, False, False)
 						My.Computer.FileSystem.MoveFile(PathStem & Entschl, FinalFile, True)
 					Catch myEx As Exception
 						Meldung("Error " + Err.Number.ToString + " in moveFile1, File:" + MyMonoFile, True, False)
@@ -456,13 +456,13 @@ Partial Public Class Form1
 					SecFL = seg.Length
 					SecFW = seg.LastWriteTime
 					SecFC = seg.CreationTime
-					If PainChek Then Meldung("File Name: " + SecFN + " File lenght: " + CStr(SecFL) + " Last Write Time: " + CStr(SecFW) + " Creation Time: " + CStr(SecFC), False, False)
+					If VerboseLog Then Meldung("File Name: " + SecFN + " File lenght: " + CStr(SecFL) + " Last Write Time: " + CStr(SecFW) + " Creation Time: " + CStr(SecFC), False, False)
 				Catch myEx As Exception
 					Meldung("Error in getting security feature", True, False)
 				End Try
 				If NativePCAP = False Then
 					Try
-						If PainChek Then Meldung("Delete PCAP File: " + PathStem & "pcap", False, False)
+						If VerboseLog Then Meldung("Delete PCAP File: " + PathStem & "pcap", False, False)
 						' The pcap is deleted only after the result was moved and its details
 						' read.
 						My.Computer.FileSystem.DeleteFile(PathStem & "pcap")

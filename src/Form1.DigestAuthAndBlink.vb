@@ -133,9 +133,9 @@ Partial Public Class Form1
                 End If
 
 
-                ' Unless wevdaf is set, requests from this instance are spaced at least one second
+                ' Unless IsWebDav is set, requests from this instance are spaced at least one second
                 ' apart. CFzeitV holds the Timer value of the last request.
-                If My.Forms.Form1.wevdaf = False Then
+                If My.Forms.Form1.IsWebDav = False Then
                     If Val(DateAndTime.Timer) - Val(CFzeitV) < 1 Then WarteCF()
                     CFzeitV = DateAndTime.Timer
                 End If

@@ -104,10 +104,10 @@ nope:
         If NoHalt Then
             StopRequest = True
         Else
-            bbenden()
+            beenden()
         End If
     End Sub
-    Private Sub bbenden()
+    Private Sub beenden()
         Dim y = MsgBox("EXIT?", MsgBoxStyle.YesNo, "pelvovo Recording Tool")
         On Error Resume Next
 
@@ -158,7 +158,7 @@ nope:
     End Sub
     Private Sub CloseAdapter() '
         Try
-            For Each conn As Connection In List.ToArray() ' close each player's connection
+            For Each conn As Connection In PlayerConnections.ToArray() ' close each player's connection
                 conn.stream.Close()
             Next
             If reclin.BackColor = Color.Red Then
@@ -323,7 +323,7 @@ nope:
     End Function
 
     Private Sub SynchTimer_Tick(sender As System.Object, e As System.EventArgs) Handles SynchTimer.Tick
-        NrPlayer.Text = List.Count.ToString ' count players
+        NrPlayer.Text = PlayerConnections.Count.ToString ' count players
 
         If FileConvert Then
             If DateiSucheSperren = False Then DateiDurchforsten()  ' file conversion has priority

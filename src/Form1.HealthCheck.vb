@@ -471,8 +471,8 @@ nodel:
                         Loop Until RepRekur = False
                         ReportingT(confNr)
                         If Agentgef = True Then
-                            If wevdaf = False Then
-                                ' When wevdaf is False, PCAPfiles(0) is relative to myCFpath.
+                            If IsWebDav = False Then
+                                ' When IsWebDav is False, PCAPfiles(0) is relative to myCFpath.
                                 ' Otherwise it is already a full path.
                                 pcapFile = myCFpath & PCAPfiles(0)
                             Else

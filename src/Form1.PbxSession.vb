@@ -38,7 +38,7 @@ Partial Public Class Form1
     Dim t As New Thread(AddressOf ListenToNewConnection)
     Dim nick As String = "unknown"
     Dim mainthread As New Thread(AddressOf ListenToNewConnection)
-    Private List As List(Of Connection) = New List(Of Connection)()
+    Private PlayerConnections As List(Of Connection) = New List(Of Connection)()
     Private PlayerLogLock As New Object() ' PlayerLog.txt is written by every player's thread
 
     Public MyFLC As Boolean = False

@@ -176,7 +176,7 @@ Partial Public Class Form1
                                             Dim chname As String
                                             ' WebDAV names are checked as they stand; otherwise
                                             ' the name is checked under myCFpath.
-                                            If wevdaf = False Then
+                                            If IsWebDav = False Then
                                                 chname = myCFpath & PCAPfiles(0)
                                             Else
                                                 chname = PCAPfiles(0)
@@ -200,7 +200,7 @@ Partial Public Class Form1
                                                 ListView1.Items(ListVpointer - 1).SubItems(2).Text = "skip"
                                                 i = 28
                                                 Dim chname As String
-                                                If wevdaf = False Then
+                                                If IsWebDav = False Then
                                                     chname = myCFpath & PCAPfiles(0)
                                                 Else
                                                     chname = PCAPfiles(0)
@@ -264,7 +264,7 @@ Partial Public Class Form1
                     ListView1.Items(ListVpointer - 1).SubItems(2).Text = "skip"
                     Dim chname As String
                     i = 42
-                    If wevdaf = False Then
+                    If IsWebDav = False Then
                         chname = myCFpath & PCAPfiles(0)
                     Else
                         chname = PCAPfiles(0)
@@ -593,21 +593,21 @@ Partial Public Class Form1
                 If checkDue = True Then
                     MasterSlave.Text = "Slave: " & KONFIG.SlaveView.Items(j).SubItems(0).Text
                     Meldung("Checking " & MasterSlave.Text, False, False)
-                    ' wevdaf is set per slave because OldSave's file checks read it.
+                    ' IsWebDav is set per slave because OldSave's file checks read it.
                     If InStr(UCase(KONFIG.SlaveView.Items(j).SubItems(1).Text), "WEBDAV") <> 0 Then
-                        wevdaf = True
+                        IsWebDav = True
                     Else
-                        wevdaf = False
+                        IsWebDav = False
                     End If
                     SlaveSave(j)
                 End If
             Next
             MasterSlave.Text = "Master: " & KONFIG.Rname.Text
-            ' After the loop, wevdaf is set back from the master's IPAddr.
+            ' After the loop, IsWebDav is set back from the master's IPAddr.
             If InStr(UCase(KONFIG.IPAddr.Text), "/") <> 0 Then
-                wevdaf = True
+                IsWebDav = True
             Else
-                wevdaf = False
+                IsWebDav = False
             End If
         Catch ex As Exception
             Meldung("Error " & Err.Number.ToString & " in reading Slaves Tables", True, False)

@@ -49,7 +49,7 @@ Partial Public Class Form1
                         newConnection.streamw = New StreamWriter(newConnection.stream)    'create a new streamwriter
 
                         newConnection.nick = newConnection.streamr.ReadLine 'get clients nickname
-                        List.Add(newConnection)
+                        PlayerConnections.Add(newConnection)
                         SetItems("ADD" + newConnection.nick)
                         newConnection.StartupTCP = True
 
@@ -71,7 +71,7 @@ Partial Public Class Form1
     Private Sub SendToAllClients(s As String)                  'sends a string to all clients
         Try
 
-            For Each conn As Connection In List.ToArray()
+            For Each conn As Connection In PlayerConnections.ToArray()
                 Try
                     SyncLock conn.streamw
                         conn.streamw.WriteLine(s)
@@ -81,7 +81,7 @@ Partial Public Class Form1
 
 
                 Catch ex As Exception
-                    List.Remove(conn)
+                    PlayerConnections.Remove(conn)
                     conn.streamw.Dispose()
                     If Err.Number = 57 Then
                         Try
@@ -91,9 +91,9 @@ Partial Public Class Form1
                             Do
                                 retval = True
 
-                                For index = 1 To List.Count
-                                    If List.Item(index - 1).stream Is conn.stream Then
-                                        List.RemoveAt(index - 1)
+                                For index = 1 To PlayerConnections.Count
+                                    If PlayerConnections.Item(index - 1).stream Is conn.stream Then
+                                        PlayerConnections.RemoveAt(index - 1)
                                         conn.stream.Close()
                                         conn.streamr.Close()
                                         conn.streamw.Close()
@@ -386,9 +386,9 @@ Partial Public Class Form1
                         Do
                             retval = True
 
-                            For index = 1 To List.Count
-                                If List.Item(index - 1).stream Is con.stream Then
-                                    List.RemoveAt(index - 1)
+                            For index = 1 To PlayerConnections.Count
+                                If PlayerConnections.Item(index - 1).stream Is con.stream Then
+                                    PlayerConnections.RemoveAt(index - 1)
                                     con.stream.Close()
                                     con.streamr.Close()
                                     con.streamw.Close()

@@ -485,8 +485,8 @@ Partial Class Form1
                     RecordGef = True
                     Agentgef = False
                     Meldung("User skipped, not in Agent group", False, False)
-                    ' With PainChek set, the whole raw ticket is written to the log.
-                    If PainChek = True Then Meldung("No Agent found in this ticket: " & Mystring, False, False)
+                    ' With VerboseLog set, the whole raw ticket is written to the log.
+                    If VerboseLog = True Then Meldung("No Agent found in this ticket: " & Mystring, False, False)
                     For i = 0 To 9
                         Cdata(i) = ""
                     Next i

@@ -88,7 +88,7 @@ Partial Public Class Form1
         End Try
         fname = apath & PCAPfiles(0)
 
-        If PainChek Then
+        If VerboseLog Then
             Meldung("Delete file on CF/webdav: " & fname, False, False)
         Else
             Meldung("Delete file on CF/webdav", False, False)
@@ -100,7 +100,7 @@ Partial Public Class Form1
                 SetupCFpass = PasswBuffer.Text
                 Dim responseData As String
                 Dim ziel As String
-                If Not wevdaf Then ziel = cfispath & PCAPfiles(0) Else ziel = PCAPfiles(0)
+                If Not IsWebDav Then ziel = cfispath & PCAPfiles(0) Else ziel = PCAPfiles(0)
                 Dim ThisWebAuth = New DigestAuthFixer(cfhost, SetupCFuser, SetupCFpass)
                 responseData = String.Empty
                 responseData = ThisWebAuth.GrabResponse(cfispath & PCAPfiles(0), cfhost, True, False, SetupCFuser, SetupCFpass, False, "")
@@ -129,7 +129,7 @@ Partial Public Class Form1
                             ' returns 1, which would mark every row as a companion.
                             If InStr(PCAPfiles(0), ListView1.Items.Item(p - 1).SubItems.Item(4).Text) Then
 
-                                If PainChek Then
+                                If VerboseLog Then
                                     Meldung("Delete 2nd file: " & cfhost & cfispath & ListView1.Items.Item(p - 1).SubItems.Item(0).Text, False, False)
                                 Else
                                     Meldung("Delete 2nd file", False, False)

@@ -226,9 +226,9 @@ Partial Public Class Form1
             LinkCheck.Enabled = True
 
             If Konfig.Syslog.Checked Then
-                PainChek = True
+                VerboseLog = True
             Else
-                PainChek = False
+                VerboseLog = False
             End If
 
             VersionLab.Text = Version & " " & Build
@@ -337,9 +337,9 @@ Partial Public Class Form1
             LinkCheck.Enabled = True
 
             If Konfig.Syslog.Checked Then
-                PainChek = True
+                VerboseLog = True
             Else
-                PainChek = False
+                VerboseLog = False
             End If
 
             VersionLab.Text = Version & " " & Build

@@ -26,7 +26,7 @@ Partial Public Class Form1
         SetupCFuser = UserBuffer.Text
         SetupCFpass = PasswBuffer.Text
         Jfile = PCAPfiles(3) & PCAPfiles(0)
-        If PainChek Then
+        If VerboseLog Then
             Meldung(" PCAP(0)= " & PCAPfiles(0) & " PCAP(1)= " & PCAPfiles(1) & " PCAP(3)= " & PCAPfiles(3) & " PCAP(4)= " & PCAPfiles(4) & " PCAP(5)= " & PCAPfiles(5) & " PCAP(6)= " & PCAPfiles(6), False, False)
         End If
         SaveIt = True
@@ -174,7 +174,7 @@ Partial Public Class Form1
                 ' The copy lands in REC\ under its original name and is renamed to CDRrec
                 ' afterwards.
                 Flocal = StoreRoot & "REC\" & PCAPfiles(0) 'only tempory
-                If PainChek Then
+                If VerboseLog Then
                     Meldung("Try to copy ID " + Cdata(0) & " in " & Flocal, False, False)
                 Else
                     Meldung("Try to copy ID " + Cdata(0), False, False)
@@ -204,7 +204,7 @@ Partial Public Class Form1
                 bgw.CancelAsync()
                 bgw.Dispose()
                 MyprogrB.Style = ProgressBarStyle.Blocks
-                If PainChek Then
+                If VerboseLog Then
                     Meldung("Try to rename file " & Flocal & " in " & CDRrec, False, False)
                 Else
                     Meldung("Try to rename", False, False)

@@ -32,7 +32,7 @@ Partial Public Class Form1
             SetupCFuser = UserBuffer.Text
             SetupCFpass = PasswBuffer.Text
 
-            If Not wevdaf Then
+            If Not IsWebDav Then
                 Try
                     TimeOut = False
                     Timerstart = DateAndTime.Timer
@@ -239,7 +239,7 @@ Partial Public Class Form1
             LabConv.Visible = False
             MyprogrB.Visible = False
             NoHalt = False
-            If StopRequest Then bbenden()
+            If StopRequest Then beenden()
         Catch ex As Exception
             Meldung("Error " + Err.Number.ToString + " in KonDispatch ", True, False)
             TCrecursiv = False

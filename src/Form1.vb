@@ -201,7 +201,7 @@ Partial Class Form1
 
     'AES cripto
 
-    Public PainChek As Boolean
+    Public VerboseLog As Boolean
     Public Afile As String
     Public Bfile As String
     Public OrgDate As String
@@ -253,7 +253,7 @@ Partial Class Form1
     Public Fileserv As Boolean
     Public httpMap As Boolean
     Public NetzwerkPfad As String
-    Public wevdaf As Boolean
+    Public IsWebDav As Boolean
 
     'Hiera
     Public GabbageCNT As Integer

@@ -65,9 +65,9 @@ Partial Public Class Konfig
         Dim psw As String
 
         If Syslog.Checked Then
-            Form1.PainChek = True
+            Form1.VerboseLog = True
         Else
-            Form1.PainChek = False
+            Form1.VerboseLog = False
         End If
         ' Val gives 0 for blank or non-numeric text, so that text is stored as "2", the same as
         ' any value below 2.
@@ -325,9 +325,9 @@ Partial Public Class Konfig
     Private Sub SaveStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveStop.Click
 
         If Syslog.Checked Then
-            Form1.PainChek = True
+            Form1.VerboseLog = True
         Else
-            Form1.PainChek = False
+            Form1.VerboseLog = False
         End If
         If Val(AutoClear.Text) < 2 Then AutoClear.Text = "2"
         If AutoDetect.Checked = False And InStr(NWDisk.Text, ":") = 0 Then NWDisk.Text = UCase(NWDisk.Text) + ":"

@@ -685,12 +685,12 @@ skippy:
             If Not CFpath.Text.EndsWith("/") Then CFpath.Text = CFpath.Text & "/"
             Form1.myCFpath = CFpath.Text
 
-            ' Any "/" in the address sets wevdaf. For example, "host/path" sets it and "host"
+            ' Any "/" in the address sets IsWebDav. For example, "host/path" sets it and "host"
             ' clears it.
             If InStr(IPAddr.Text, "/") <> 0 Then
-                Form1.wevdaf = True
+                Form1.IsWebDav = True
             Else
-                Form1.wevdaf = False
+                Form1.IsWebDav = False
             End If
             ' A second report check needs both the Check2nd box and a non-blank standby report
             ' address. Either one alone leaves RepDcheck False.

@@ -90,11 +90,11 @@ Partial Public Class Form1
 
     End Function
 
-    Public Sub Meldung(ByVal Mess As String, ByVal type As Boolean, ByVal SWfehler As Boolean)
+    Public Sub Meldung(ByVal Mess As String, ByVal isError As Boolean, ByVal SWfehler As Boolean)
         Try
             Dim LstBoxMax As Integer = 30
             Dim PrintString As String = Date.Now.Hour.ToString("00") & ":" & Date.Now.Minute.ToString("00") & ":" & Date.Now.Second.ToString("00") & " "
-            If type = False Then
+            If isError = False Then
                 If Konfig.Syslog.Checked Then
                     FileClose(99)
                     FileOpen(99, Pfad & "iREC_Sys_Log.txt", OpenMode.Append)

@@ -75,12 +75,12 @@ Public Module Soap
             For Each n As XmlNode In doc.DocumentElement.ChildNodes
                 If TypeOf n Is XmlElement AndAlso n.LocalName = "Body" Then bodyEl = CType(n, XmlElement)
             Next
-            Dim call1 As XmlElement = Nothing
+            Dim callEl As XmlElement = Nothing
             For Each n As XmlNode In bodyEl.ChildNodes
-                If TypeOf n Is XmlElement AndAlso Not CType(n, XmlElement).HasAttribute("id") Then call1 = CType(n, XmlElement) : Exit For
+                If TypeOf n Is XmlElement AndAlso Not CType(n, XmlElement).HasAttribute("id") Then callEl = CType(n, XmlElement) : Exit For
             Next
-            method = call1.LocalName
-            For Each n As XmlNode In call1.ChildNodes
+            method = callEl.LocalName
+            For Each n As XmlNode In callEl.ChildNodes
                 If Not TypeOf n Is XmlElement Then Continue For
                 Dim el = CType(n, XmlElement)
                 Dim href = el.GetAttribute("href")
@@ -99,7 +99,7 @@ Public Module Soap
         Dim note As String = method
         Select Case method
             Case "Admin"
-                out.Append(XStr("return", Admin(P0(p, "xml"))))
+                out.Append(XStr("return", Admin(Param(p, "xml"))))
             Case "Version"
                 out.Append(XInt("return", 1))
                 out.Append(XStr("GatekeeperID", "PbxStub"))
@@ -107,7 +107,7 @@ Public Module Soap
                 out.Append(XStr("FirmwareVersion", "stub-1.0"))
                 out.Append(XStr("SerialNumber", "STUB-" & Program.Port.ToString("00000")))
             Case "Initialize"
-                Dim s As New Session With {.User = P0(p, "user")}
+                Dim s As New Session With {.User = Param(p, "user")}
                 SyncLock Sessions
                     s.Id = NextSession
                     NextSession += 1
@@ -118,24 +118,24 @@ Public Module Soap
                 out.Append(XInt("return", s.Id))
                 out.Append(XInt("key", s.Key))
             Case "Echo"
-                Dim s = GetSession(P0(p, "session"))
-                Dim ok = s IsNot Nothing AndAlso s.Key.ToString() = P0(p, "key")
+                Dim s = GetSession(Param(p, "session"))
+                Dim ok = s IsNot Nothing AndAlso s.Key.ToString() = Param(p, "key")
                 out.Append(XInt("return", If(ok, 1, 0)))
             Case "End"
-                Dim s = GetSession(P0(p, "session"))
+                Dim s = GetSession(Param(p, "session"))
                 If s IsNot Nothing Then
                     SyncLock Sessions
                         Sessions.Remove(s.Id)
                     End SyncLock
                 End If
             Case "UserInitialize"
-                Dim s = GetSession(P0(p, "session"))
-                Dim u = FindByCn(P0(p, "user"))
+                Dim s = GetSession(Param(p, "session"))
+                Dim u = FindByCn(Param(p, "user"))
                 out.Append(XInt("return", If(s IsNot Nothing AndAlso u IsNot Nothing, UserId(u.Cn), 0)))
             Case "FindUser"
                 Dim count As Integer = 0
-                Integer.TryParse(P0(p, "count"), count)
-                Dim start = P0(p, "cn")
+                Integer.TryParse(Param(p, "count"), count)
+                Dim start = Param(p, "cn")
                 Dim found = Users().Where(Function(u) String.Compare(u.Cn, start, StringComparison.OrdinalIgnoreCase) >= 0).ToList()
                 If count > 0 AndAlso found.Count > count Then found = found.Take(count).ToList()
                 note &= " " & found.Count
@@ -144,7 +144,7 @@ Public Module Soap
                 ' This PBX grants no licence: the answer is always empty.
                 out.Append(XStr("return", ""))
             Case "Poll"
-                Dim r = Poll(P0(p, "session"))
+                Dim r = Poll(Param(p, "session"))
                 note &= " " & r.Item2
                 out.Append("<return xsi:type=""tns:AnyInfo"">" & r.Item1 & "</return>")
             Case Else
@@ -154,7 +154,7 @@ Public Module Soap
         Return Tuple.Create(Reply(ctx, 200, "text/xml; charset=utf-8", xml), note)
     End Function
 
-    Private Function P0(p As Dictionary(Of String, String), name As String) As String
+    Private Function Param(p As Dictionary(Of String, String), name As String) As String
         Dim v As String = Nothing
         If p.TryGetValue(name, v) AndAlso v IsNot Nothing Then Return v
         Return ""

@@ -9,8 +9,8 @@ Public Class StartTests
                        PumpUntil(Function() Directory.Exists(store & "LOG"), 20)
                        Assert.True(main.Visible)
                        Assert.True(main.ExitBut.Visible AndAlso main.GoKonfig.Visible AndAlso main.MainLog.Visible)
-                       For Each sub1 In {"TMP", "REC", "DEL", "NET", "LOG"}
-                           Assert.True(Directory.Exists(store & sub1), sub1)
+                       For Each folder In {"TMP", "REC", "DEL", "NET", "LOG"}
+                           Assert.True(Directory.Exists(store & folder), folder)
                        Next
                        Assert.Contains("Final Path= ", ErrorLog(settings))
                        Assert.Equal("/", main.myCFpath) ' the setup read ran to its end without a CF path

@@ -143,26 +143,26 @@ Public Class myPBX
 
                                     If sc = True Then Exit For
                                 Next i
-                                ' A conference that already has a row was handled in the loop above.
+                                ' A conference that already has a row gets no second row.
                                 If sc = False Then
                                     If goodline = -1 Then goodline = i
                                     i = goodline
                                     Form1.ZCCR(0, i, 0) = ci.info(0).vals
                                     Form1.ZCCR(4, i, 0) = ci.call.ToString()
                                     Form1.ZCCR(1, i, 0) = ci.user.ToString()
-                                    For x = 0 To Form1.RAgentCNT
-                                        If ci.user = Val(Form1.Agent(x, 3)) Then
-                                            Form1.Agent(x, 5) = "True"
-                                            Form1.ZCCR(2, i, 0) = ("True")
-                                            If Form1.Agent(x, 4) = ci.info(0).vals Then
-                                                If Form1.Agent(x, 6) = "" Then Form1.Agent(x, 6) = "True"
-                                            End If
-                                            Form1.Agent(x, 4) = ci.info(0).vals
-                                            Form1.AgntAct = True
-                                            Exit For
-                                        End If
-                                    Next
                                 End If
+                                For x = 0 To Form1.RAgentCNT
+                                    If ci.user = Val(Form1.Agent(x, 3)) Then
+                                        Form1.Agent(x, 5) = "True"
+                                        Form1.ZCCR(2, i, 0) = ("True")
+                                        If Form1.Agent(x, 4) = ci.info(0).vals Then
+                                            If Form1.Agent(x, 6) = "" Then Form1.Agent(x, 6) = "True"
+                                        End If
+                                        Form1.Agent(x, 4) = ci.info(0).vals
+                                        Form1.AgntAct = True
+                                        Exit For
+                                    End If
+                                Next
                             End If
                         End If
                     End If

@@ -51,6 +51,8 @@ Public Class PbxSessionTests
                               Dim inTable = Function() Enumerable.Range(0, 100).Any(Function(r) main.ZCCR(0, r, 0) = "4711")
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;active" & vbLf)
                               Assert.True(PumpUntil(inTable, 10), "call in table")
+                              ' a later poll of her call sets her first-message flag ("False" once sent)
+                              Assert.True(PumpUntil(Function() main.Agent(0, 6) <> "", 10), "first message due")
                               main.TraceBut.PerformClick()
                               Assert.Contains("ci.conf:4711 ci.user:" & main.Agent(0, 3) & " ci.call:501", ErrorLog(settings))
                               File.WriteAllText(pbx.DataDir & "calls.txt", "501;alice;4711;ended" & vbLf)
